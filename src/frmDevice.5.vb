@@ -211,7 +211,7 @@ Partial Public Class frmDevice
                 ucScannerAlarm.Language = Lang
                 pb.Image = imlIcon.Images("alarm1")
                 If Me.Height < ucScannerAlarm.Height + 96 Then Me.Height = ucScannerAlarm.Height + 96
-            Case menuTab.Output
+            Case menuTab.Out
                 If Lang = "PL" Then lbl.Text = "Wyjście" Else lbl.Text = "Output"
                 If IsNothing(ucOut) Then
                     ucOut = New ucOut
@@ -222,7 +222,7 @@ Partial Public Class frmDevice
                 pb.Image = imlIcon.Images("out1")
                 If Me.Height < ucOut.Height + 96 Then Me.Height = ucOut.Height + 96
             ' Output2 has no panel of its own. It only sizes the window to gbOut2.
-            Case menuTab.Output2
+            Case menuTab.Out2
                 If Lang = "PL" Then lbl.Text = "Wyjście" Else lbl.Text = "Output"
                 pb.Image = imlIcon.Images("out1")
                 If Me.Height < gbOut2.Height + 96 Then Me.Height = gbOut2.Height + 96
@@ -231,7 +231,7 @@ Partial Public Class frmDevice
             Case menuTab.Led
                 lbl.Text = "LED"
                 pb.Image = imlIcon.Images("out1")
-            Case menuTab.Scanner
+            Case menuTab.Scanner1
                 If Lang = "PL" Then lbl.Text = "Skaner" Else lbl.Text = "Scanner"
                 If IsNothing(ucScanner1) Then
                     ucScanner1 = New ucScanner1
@@ -308,7 +308,7 @@ Partial Public Class frmDevice
                 ucGsmAlarm.Language = Lang
                 pb.Image = imlIcon.Images("alarm1")
                 If Me.Height < ucGsmAlarm.Height + 96 Then Me.Height = ucGsmAlarm.Height + 96
-            Case menuTab.Clip
+            Case menuTab.Sms
                 lbl.Text = "SMS/CLIP"
                 pb.Image = imlIcon.Images("clip1")
                 If Me.Height < gbSms.Height + 96 Then Me.Height = gbSms.Height + 96
@@ -357,7 +357,7 @@ Partial Public Class frmDevice
                 lbl.Text = ucTerminal.MenuName
                 pb.Image = imlIcon.Images("terminal1")
                 If Me.Height < ucTerminal.Height + 96 Then Me.Height = ucTerminal.Height + 96
-            Case menuTab.Demo
+            Case menuTab.DemoNav
                 If IsNothing(ucDemoNav) Then
                     ucDemoNav = New ucDemoNav
                     Me.Controls.Add(ucDemoNav)

@@ -814,7 +814,7 @@ Public Class frmScan
         Next
 
         sNonce = "M-SEARCH * HTTP/1.1" & vbCrLf
-        sNonce = sNonce & "Host:239.255.255.250:1900" & vbCrLf
+        sNonce = sNonce & "Host:" & My.Settings.ssdp_addr & ":1900" & vbCrLf
         sNonce = sNonce & "ST:upnp:rootdevice" & vbCrLf
         sNonce = sNonce & "Man:" & Chr(34) & "ssdp:discover" & Chr(34) & vbCrLf
         sNonce = sNonce & "MX:1" & vbCrLf
@@ -824,7 +824,7 @@ Public Class frmScan
         Dim SendBytes() As Byte = System.Text.Encoding.Default.GetBytes(sNonce)
 
         Try
-            UDP.Connect(System.Net.IPAddress.Parse("239.255.255.250"), 1900)
+            UDP.Connect(System.Net.IPAddress.Parse(My.Settings.ssdp_addr), 1900)
             UDP.Send(SendBytes, SendBytes.Length)
             UDP.Close()
 

@@ -1,5 +1,13 @@
 Public Class ucBluetooth
 
+    ' The views that ViewMode takes: only mini enables the UUID box, only temp has Eco.
+    Public Enum eBluetoothMode As Byte
+        lite = 0
+        mini = 1
+        temp = 2
+        meter = 3
+    End Enum
+
     ' Delegaty 
     Delegate Sub WriteEventHandler()
     Public Event Write As WriteEventHandler
