@@ -312,8 +312,6 @@ Public Class frmScan
             If devAddr.Contains(device.Addr) Then
                 devAddr.Add(device.Addr)
 
-                Me.Top = devicesCount * 60
-
                 For i As Integer = 0 To pnlDevices.Controls.Count - 1
                     Dim infoDev As ucDevice = CType(pnlDevices.Controls(i), ucDevice)
                     If infoDev.DevAddr = device.Addr Then
@@ -885,8 +883,8 @@ Public Class frmScan
                         retName = Mid(retData, bg + 7, ed - bg - 7)
 
                         bg = InStr(retData, "RE.mireZa.pl: ")
-                        If retData.Length >= (bg + 12 + 32) Then
-                            retNonce = retData.Substring(bg + 12, 32)
+                        If retData.Length >= (bg + 13 + 32) Then
+                            retNonce = retData.Substring(bg + 13, 32)
 
                             If retNonce = RndStr Then
                                 collPort.Add(retName)

@@ -36,15 +36,12 @@ Namespace My
         End Property
 
         ' The address that the SSDP search for LAN gateways is sent to.
-        <Global.System.Configuration.UserScopedSettingAttribute(), _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("239.255.255.250")> _
-        Public Property ssdp_addr() As String
+        Public ReadOnly Property ssdp_addr() As String
             Get
                 Return CType(Me("ssdp_addr"), String)
             End Get
-            Set(value As String)
-                Me("ssdp_addr") = value
-            End Set
         End Property
 
     End Class
