@@ -1,0 +1,131 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's windows as a user does, against the stand-in gateway started in-process.
+''' Message boxes and the device window are modal: a timer on the window's thread answers them.
+''' </summary>
+Public Module Ui
+
+    Private gw As DongleStub.Gateway
+    ' The texts of the message boxes shown, in order.
+    Public Messages As New List(Of String)
+    ' Runs for a modal window other than a message box, once it is shown; the window is closed after.
+    Public OnDialog As Action(Of Form)
+    Private WithEvents watcher As Timer
+
+    Public ReadOnly Property Gateway As DongleStub.Gateway
+        Get
+            If IsNothing(gw) Then
+                gw = New DongleStub.Gateway(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.txt"), TextWriter.Null)
+                gw.Start()
+            End If
+            Return gw
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Starts the scan window as the program does (its default instance), in the culture's
+    ''' language, with the SSDP search sent to this machine.
+    ''' </summary>
+    Public Function OpenScanWindow(Optional ByVal culture As String = "en-US") As frmScan
+        Dim g = Gateway
+        ' The link's subscribers belong to the windows of earlier tests.
+        For Each name As String In {"NewNameEvent", "EvnNotifyEvent", "EvnDisconnectEvent", "EvnFirmwarePercentEvent", "EvnFirmwareProgramingEvent"}
+            GetType(modMireza).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
+        Next
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Global.calriTix.My.MySettings.Default("ssdp_addr") = "127.0.0.1"
+        Messages.Clear()
+        OnDialog = Nothing
+        If IsNothing(watcher) Then
+            watcher = New Timer With {.Interval = 50}
+            watcher.Start()
+        End If
+        Dim f As frmScan = Global.calriTix.My.MyProject.Forms.frmScan
+        f.Show()
+        Return f
+    End Function
+
+    Public Sub CloseScanWindow(ByVal f As frmScan)
+        f.Close()
+        f.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Lets the window's thread handle its messages until the condition holds.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Threading.Thread.Sleep(20)
+        Loop While Date.Now < until
+        Return False
+    End Function
+
+    Public Sub Click(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Chooses the gateway the SSDP search found, as clicking the port name does.
+    ''' </summary>
+    Public Sub ChooseGateway(ByVal f As frmScan)
+        Assert.True(WaitFor(Function() f.lblPort.Text = DongleStub.Gateway.GatewayName OrElse PortCount(f) > 1))
+        While f.lblPort.Text <> DongleStub.Gateway.GatewayName
+            Click(f.lblPort)
+        End While
+    End Sub
+
+    Public Function PortCount(ByVal f As frmScan) As Integer
+        Return CType(GetType(frmScan).GetField("collPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Collection).Count
+    End Function
+
+    ''' <summary>
+    ''' Scans through the gateway and returns the device rows, top to bottom.
+    ''' </summary>
+    Public Function Scan(ByVal f As frmScan) As List(Of ucDevice)
+        ChooseGateway(f)
+        Click(f.picScan)
+        Assert.True(WaitFor(Function() f.picScan.Enabled AndAlso Not f.timScan.Enabled, 15))
+        Return f.pnlDevices.Controls.Cast(Of ucDevice).OrderBy(Function(d) d.Top).ToList
+    End Function
+
+    ''' <summary>
+    ''' Double-clicks the device's row; check runs on the device window once it is shown.
+    ''' Returns whether the device window opened.
+    ''' </summary>
+    Public Function OpenDevice(ByVal f As frmScan, ByVal addr As String, ByVal check As Action(Of frmDevice)) As Boolean
+        Dim opened As Boolean
+        OnDialog = Sub(d)
+                       If TypeOf d Is frmDevice Then
+                           opened = True
+                           check(CType(d, frmDevice))
+                       End If
+                   End Sub
+        f.Dev_DoubleClick(addr, Nothing)
+        OnDialog = Nothing
+        Return opened
+    End Function
+
+    Private Sub watcher_Tick(sender As Object, e As EventArgs) Handles watcher.Tick
+        For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not w.Visible OrElse Not w.Modal Then Continue For
+            If w.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(w.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w))
+            ElseIf Not IsNothing(OnDialog) Then
+                Dim act As Action(Of Form) = OnDialog
+                OnDialog = Nothing
+                act(w)
+            Else
+                Continue For
+            End If
+            w.Close()
+        Next
+    End Sub
+
+End Module
