@@ -21,14 +21,12 @@ Partial Public Class frmDevice
             chkOut2List.Checked = True
         End If
         cmbOut2Type1.SelectedIndex = Settings.OutputMode And 1
-        ' Only types 0, 2 and 3 have entries. Any other value leaves the previous selection in
-        ' place.
-        If Settings.OutputType = 0 Then
+        ' Only types 0 and 2 have entries; bit 15 is not part of the type. Any other value leaves
+        ' the previous selection in place.
+        If (Settings.OutputType And &H7FFF) = 0 Then
             cmbOut2Type2.SelectedIndex = 0
-        ElseIf Settings.OutputType = 2 Then
+        ElseIf (Settings.OutputType And &H7FFF) = 2 Then
             cmbOut2Type2.SelectedIndex = 1
-        ElseIf Settings.OutputType = 3 Then
-            cmbOut2Type2.SelectedIndex = 2
         End If
         ' A time maps to the smallest preset that is at least as large. For example 750000 selects
         ' index 3 (1000000), and anything above 1800000000 selects the last entry.

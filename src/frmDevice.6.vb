@@ -70,7 +70,7 @@ Partial Public Class frmDevice
                                 Case menuTab.Http
                                     pb.Image = imlIcon.Images("http2")
                                 Case menuTab.Gprs
-                                    pb.Image = imlIcon.Images("link22")
+                                    pb.Image = imlIcon.Images("link2")
                                 Case menuTab.Mag
                                     pb.Image = imlIcon.Images("kont2")
                                 Case menuTab.Beacon

@@ -270,7 +270,7 @@ Partial Public Class frmDevice
         HigroSensorSettings(17) = b(17)
         AccSensorSettings(17) = b(17)
         ThermocoupleSensorSettings(17) = b(17)
-        HigroSensorSettings(17) = b(17)
+        VoltageSensorSettings(17) = b(17)
         PressureSensorSettings(17) = b(17)
         Return True
     End Function
@@ -788,7 +788,7 @@ Err:
             frmPilot.ShowDialog()
         Else
             MyDisconnect()
-            MsgBox("read_error", MsgBoxStyle.Critical)
+            MsgBox(GetStringMsg("read_error"), MsgBoxStyle.Critical)
         End If
 
     End Sub

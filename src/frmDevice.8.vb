@@ -105,7 +105,7 @@ Partial Public Class frmDevice
 
 write_error:
         MyDisconnect()
-        MsgBox("write_error", MsgBoxStyle.Critical)
+        MsgBox(GetStringMsg("write_error"), MsgBoxStyle.Critical)
     End Sub
 
     ''' <summary>
@@ -196,7 +196,7 @@ write_error:
 
 write_error:
         MyDisconnect()
-        MsgBox("write_error", MsgBoxStyle.Critical)
+        MsgBox(GetStringMsg("write_error"), MsgBoxStyle.Critical)
     End Sub
 
 

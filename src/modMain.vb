@@ -422,7 +422,7 @@ Module modMain
             ((manuf And &HFF08) = &H9500) Or ((manuf And &HFF08) = &H9A00) Or _
             ((manuf And &HFF08) = &H9E00) Or ((manuf And &HFF08) = &H9B00) Or _
             ((manuf And &HFF08) = &H9C00) Or ((manuf And &HFF08) = &H9D00) Or _
-            ((manuf And &HFF08) = &H9600) Or ((manuf And &HFF08) = &H8100) Then
+            ((manuf And &HFF08) = &H9600) Or ((manuf And &HFF08) = &H8100) Or ((manuf And &HFF08) = &H9800) Then
             'read temp sensor
             If ReadByUuid("D3D48371BB0411E3A5E20800200C9A66", 1, 65535) < 0 Then Return False
             handleSet = CharacteristicHandle

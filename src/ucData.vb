@@ -45,7 +45,7 @@ Public Class ucData
         cmbPeriod.SelectedIndex = (TempSensorSettings(5) >> 4) And 3
 
         If (CurrDevice.Manuf And &HF008) = &H9000 Then
-            cmbPeriod.Enabled = False
+            cmbPeriod.Enabled = True
         Else
             cmbPeriod.Enabled = False
         End If

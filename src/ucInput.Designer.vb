@@ -41,7 +41,6 @@ Partial Class ucInput
         Me.gbInput.Size = New System.Drawing.Size(302, 195)
         Me.gbInput.TabIndex = 29
         Me.gbInput.TabStop = False
-        Me.gbInput.Visible = False
         '
         'chkEeprom
         '

@@ -247,7 +247,7 @@ Public Class ucScannerAlarm
         ' &H92C has &H800 set, and &H92C And &H7FF gives back 300.
         If rbPort.Checked Then
             data(0) = Val(txtPort.Text) And &HFF
-            data(1) = (Val(txtPort.Text) And &H3FF) >> 8
+            data(1) = (Val(txtPort.Text) And &H7FF) >> 8
             data(1) = data(1) Or &H8
         End If
         If (CurrDevice.Manuf And &HFF08) = &HB300 Then

@@ -148,7 +148,7 @@ Public Class ucThermo
 
             nudCorrection.Value = CDec(Val)
 
-        ElseIf (CurrDevice.Manuf And &HFF08) = &H9C00 Then
+        ElseIf (CurrDevice.Manuf And &HFF08) = &H9C00 Or (CurrDevice.Manuf And &HFF08) = &H9D00 Then
 
             nudCorrection.DecimalPlaces = 4
             nudCorrection.Increment = CDec(0.01)
@@ -163,7 +163,7 @@ Public Class ucThermo
 
             nudCorrection.Value = CDec(Val)
 
-        ElseIf (CurrDevice.Manuf And &HFF08) = &H9300 Or (CurrDevice.Manuf And &HFF08) = &H9B00 Or (CurrDevice.Manuf And &HFF08) = &H9D00 Then
+        ElseIf (CurrDevice.Manuf And &HFF08) = &H9300 Or (CurrDevice.Manuf And &HFF08) = &H9B00 Then
 
             nudCorrection.DecimalPlaces = 5
             nudCorrection.Increment = CDec(0.0625)
@@ -238,6 +238,8 @@ Public Class ucThermo
         Else
             siSensorMul = 1
         End If
+        ' GetTemperature reads this family in sixteenths of a degree.
+        If (CurrDevice.Manuf And &HFF08) = &H9E00 Then siSensorMul *= 16
 
         ' These cases must use the same masked model codes and scales as GetSettings.
         Select Case (CurrDevice.Manuf And &HFF08)
@@ -338,8 +340,7 @@ Public Class ucThermo
                     ' Without this clamp, -30 would give 480 * -72.5 = -34800, which is below the
                     ' Int16 range. -25 gives -32400.
                     If val < -25 Then val = -25
-                    ' Mode 2 adds a -42.5 offset; the other modes do not. For example, 0 °C gives
-                    ' -20400.
+                    ' GetTemperature reads 42.5 + raw / 480, so 0 °C is -20400.
                     siTemp = 480 * (val - 42.5)
                     byCfg(6) = siTemp And &HFF
                     byCfg(7) = (siTemp >> 8) And &HFF
@@ -352,13 +353,15 @@ Public Class ucThermo
                 Else
 
                     val = nudUp.Value
-                    ' Example: 25 °C gives 12000.
-                    siTemp = 480 * val
+                    If val < -25 Then val = -25
+                    ' Example: 25 °C gives -8400.
+                    siTemp = 480 * (val - 42.5)
                     byCfg(6) = siTemp And &HFF
                     byCfg(7) = (siTemp >> 8) And &HFF
 
                     val = nudDown.Value
-                    siTemp = 480 * val
+                    If val < -25 Then val = -25
+                    siTemp = 480 * (val - 42.5)
                     byCfg(10) = siTemp And &HFF
                     byCfg(11) = (siTemp >> 8) And &HFF
 

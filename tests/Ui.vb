@@ -14,7 +14,11 @@ Public Module Ui
     Public Messages As New List(Of String)
     ' Runs for a modal window other than a message box, once it is shown; the window is closed after.
     Public OnDialog As Action(Of Form)
+    Private failure As Exception
+    ' Two timers, since a timer's tick does not come again while an earlier one waits: one answers
+    ' message boxes, the other the device window.
     Private WithEvents watcher As Timer
+    Private WithEvents boxWatcher As Timer
 
     Public ReadOnly Property Gateway As DongleStub.Gateway
         Get
@@ -40,10 +44,15 @@ Public Module Ui
         Global.calriTix.My.MySettings.Default("ssdp_addr") = "127.0.0.1"
         Messages.Clear()
         OnDialog = Nothing
-        If IsNothing(watcher) Then
-            watcher = New Timer With {.Interval = 50}
-            watcher.Start()
+        ' The timer runs on the thread that makes it, which is this test's.
+        If Not IsNothing(watcher) Then
+            watcher.Dispose()
+            boxWatcher.Dispose()
         End If
+        watcher = New Timer With {.Interval = 50}
+        watcher.Start()
+        boxWatcher = New Timer With {.Interval = 50}
+        boxWatcher.Start()
         Dim f As frmScan = Global.calriTix.My.MyProject.Forms.frmScan
         f.Show()
         Return f
@@ -107,20 +116,61 @@ Public Module Ui
                            check(CType(d, frmDevice))
                        End If
                    End Sub
+        failure = Nothing
         f.Dev_DoubleClick(addr, Nothing)
         OnDialog = Nothing
+        If Not IsNothing(failure) Then Throw New Exception("In the device window", failure)
         Return opened
     End Function
 
-    Private Sub watcher_Tick(sender As Object, e As EventArgs) Handles watcher.Tick
+    ''' <summary>
+    ''' Clicks the device window's menu entry and returns the panel it shows.
+    ''' </summary>
+    Public Function ShowTab(Of T As Control)(ByVal d As frmDevice, ByVal caption As String) As T
+        Dim entry As Control = d.pnlToolbox.Controls.Cast(Of Control).First(Function(p) p.Controls.OfType(Of Label).First.Text = caption)
+        Click(entry)
+        Return d.Controls.OfType(Of T).Single(Function(c) c.Visible AndAlso c.Location = New Drawing.Point(148, 58))
+    End Function
+
+    ''' <summary>
+    ''' Opens the device, shows the tab and lets change set it and press its write button; then,
+    ''' after a new scan, opens the device again and lets check see what it reads back.
+    ''' </summary>
+    Public Sub WriteAndReadBack(Of T As Control)(ByVal addr As String, ByVal tab As String, ByVal change As Action(Of T), ByVal check As Action(Of T))
+        Dim f As frmScan = OpenScanWindow()
+        Try
+            Scan(f)
+            Assert.True(OpenDevice(f, addr, Sub(d) change(ShowTab(Of T)(d, tab))))
+            Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
+            Scan(f)
+            Assert.True(OpenDevice(f, addr, Sub(d) check(ShowTab(Of T)(d, tab))))
+        Finally
+            CloseScanWindow(f)
+        End Try
+    End Sub
+
+    Private Sub boxWatcher_Tick(sender As Object, e As EventArgs) Handles boxWatcher.Tick
         For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not w.Visible OrElse Not w.Modal Then Continue For
-            If w.GetType.Name = "MessageBoxForm" Then
+            If w.Visible AndAlso w.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(w.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w))
-            ElseIf Not IsNothing(OnDialog) Then
+                w.Close()
+            End If
+        Next
+    End Sub
+
+    Private Sub watcher_Tick(sender As Object, e As EventArgs) Handles watcher.Tick
+        ' A message box shown while the window loads is answered first.
+        If Application.OpenForms.Cast(Of Form).Any(Function(x) x.GetType.Name = "MessageBoxForm") Then Exit Sub
+        For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not w.Visible OrElse Not w.Modal OrElse w.GetType.Name = "MessageBoxForm" Then Continue For
+            If Not IsNothing(OnDialog) Then
                 Dim act As Action(Of Form) = OnDialog
                 OnDialog = Nothing
-                act(w)
+                Try
+                    act(w)
+                Catch ex As Exception
+                    failure = ex
+                End Try
             Else
                 Continue For
             End If
