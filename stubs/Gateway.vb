@@ -272,12 +272,11 @@ Public Class Gateway
                 Do
                     Dim line As String = r.ReadLine
                     If IsNothing(line) Then Exit Do
-                    Dim reply As String
                     SyncLock gw.sessions
-                        reply = Serve(line.Trim)
+                        Dim reply As String = Serve(line.Trim)
+                        gw.Print(line & " -> " & reply)
                         Send(reply)
                     End SyncLock
-                    gw.Print(line & " -> " & reply)
                 Loop
             Catch ex As Exception
             End Try

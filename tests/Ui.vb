@@ -14,6 +14,10 @@ Public Module Ui
     Public Messages As New List(Of String)
     ' Runs for a modal window other than a message box, once it is shown; the window is closed after.
     Public OnDialog As Action(Of Form)
+    ' Runs for a modal window that opens over the device window (the pilot list); it is closed after.
+    Public OnInnerDialog As Action(Of Form)
+    ' What the stand-in printed, a line for each request it served.
+    Public ReadOnly GatewayLog As New IO.StringWriter
     Private failure As Exception
     ' Two timers, since a timer's tick does not come again while an earlier one waits: one answers
     ' message boxes, the other the device window.
@@ -23,7 +27,7 @@ Public Module Ui
     Public ReadOnly Property Gateway As DongleStub.Gateway
         Get
             If IsNothing(gw) Then
-                gw = New DongleStub.Gateway(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.txt"), TextWriter.Null)
+                gw = New DongleStub.Gateway(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "devices.txt"), GatewayLog)
                 gw.Start()
             End If
             Return gw
@@ -153,6 +157,15 @@ Public Module Ui
         For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
             If w.Visible AndAlso w.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(w.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w))
+                w.Close()
+            ElseIf w.Visible AndAlso TypeOf w Is frmPilot AndAlso Not IsNothing(OnInnerDialog) Then
+                Dim act As Action(Of Form) = OnInnerDialog
+                OnInnerDialog = Nothing
+                Try
+                    act(w)
+                Catch ex As Exception
+                    failure = ex
+                End Try
                 w.Close()
             End If
         Next
