@@ -10,13 +10,7 @@ Public Class DeviceJobsTests
 
     ' Runs action in the device window of addr, after a scan.
     Private Shared Sub InDevice(ByVal addr As String, ByVal action As Action(Of frmDevice))
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.True(OpenDevice(f, addr, action))
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(Sub(f) Assert.True(OpenDevice(f, addr, action)))
     End Sub
 
     Private Shared Function Memory(ByVal addr As String) As Byte()

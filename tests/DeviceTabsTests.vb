@@ -6,22 +6,19 @@ Public Class DeviceTabsTests
 
     <Fact>
     Public Sub EveryMenuEntryShowsItsPanel()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            For Each dev In Gateway.Devices.Where(Function(x) x.Flags = 0 AndAlso x.Addr <> "00A050000014")
-                Assert.True(OpenDevice(f, dev.Addr,
-                    Sub(d)
-                        For Each entry As Panel In d.pnlToolbox.Controls
-                            Click(entry)
-                            Assert.Equal(Color.FromArgb(27, 198, 180), entry.BackColor)
-                            Assert.Single(d.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso c.Location = New Point(148, 58)))
-                        Next
-                    End Sub), dev.Name)
-            Next
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                For Each dev In Gateway.Devices.Where(Function(x) x.Flags = 0 AndAlso x.Addr <> "00A050000014")
+                    Assert.True(OpenDevice(f, dev.Addr,
+                        Sub(d)
+                            For Each entry As Panel In d.pnlToolbox.Controls
+                                Click(entry)
+                                Assert.Equal(Color.FromArgb(27, 198, 180), entry.BackColor)
+                                Assert.Single(d.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso c.Location = New Point(148, 58)))
+                            Next
+                        End Sub), dev.Name)
+                Next
+            End Sub)
     End Sub
 
     <Fact>
@@ -46,43 +43,40 @@ Public Class DeviceTabsTests
 
     <Fact>
     Public Sub SecurityTabSetsThePasswordThatTheNextLoginNeeds()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            f.txtAdvPswd.Text = "secret"
-            Assert.True(OpenDevice(f, "00A050000014",
-                Sub(d)
-                    Dim p = ShowTab(Of ucSecurity)(d, "Security")
-                    Assert.True(p.chkPswd.Checked)
-                    p.txtPswd.Text = "other"
-                    p.chkMac.Checked = True
-                    Click(p.btnWrite)
-                End Sub))
-            Assert.False(OpenDevice(f, "00A050000014", Sub(d) Return))
-            f.txtAdvPswd.Text = "other"
-            Assert.True(OpenDevice(f, "00A050000014",
-                Sub(d)
-                    Dim p = ShowTab(Of ucSecurity)(d, "Security")
-                    Assert.True(p.chkMac.Checked)
-                    Assert.Equal("other", p.txtPswd.Text)
-                    Click(p.chkPswd)
-                    Click(p.btnWrite)
-                End Sub))
-            f.txtAdvPswd.Text = ""
-            Assert.True(OpenDevice(f, "00A050000014", Sub(d) Assert.False(ShowTab(Of ucSecurity)(d, "Security").chkPswd.Checked)))
-            f.txtAdvPswd.Text = "x"
-            Assert.True(OpenDevice(f, "00A050000014",
-                Sub(d)
-                    Dim p = ShowTab(Of ucSecurity)(d, "Security")
-                    Click(p.chkPswd)
-                    p.txtPswd.Text = "secret"
-                    p.chkMac.Checked = False
-                    Click(p.btnWrite)
-                End Sub))
-            Assert.Empty(Messages)
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                f.txtAdvPswd.Text = "secret"
+                Assert.True(OpenDevice(f, "00A050000014",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucSecurity)(d, "Security")
+                        Assert.True(p.chkPswd.Checked)
+                        p.txtPswd.Text = "other"
+                        p.chkMac.Checked = True
+                        Click(p.btnWrite)
+                    End Sub))
+                Assert.False(OpenDevice(f, "00A050000014", Sub(d) Return))
+                f.txtAdvPswd.Text = "other"
+                Assert.True(OpenDevice(f, "00A050000014",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucSecurity)(d, "Security")
+                        Assert.True(p.chkMac.Checked)
+                        Assert.Equal("other", p.txtPswd.Text)
+                        Click(p.chkPswd)
+                        Click(p.btnWrite)
+                    End Sub))
+                f.txtAdvPswd.Text = ""
+                Assert.True(OpenDevice(f, "00A050000014", Sub(d) Assert.False(ShowTab(Of ucSecurity)(d, "Security").chkPswd.Checked)))
+                f.txtAdvPswd.Text = "x"
+                Assert.True(OpenDevice(f, "00A050000014",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucSecurity)(d, "Security")
+                        Click(p.chkPswd)
+                        p.txtPswd.Text = "secret"
+                        p.chkMac.Checked = False
+                        Click(p.btnWrite)
+                    End Sub))
+                Assert.Empty(Messages)
+            End Sub)
     End Sub
 
     <Fact>
@@ -192,64 +186,55 @@ Public Class DeviceTabsTests
 
     <Fact>
     Public Sub AdcFamilyReadsItsOwnThermometerSettings()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.True(OpenDevice(f, "00A050000004", Sub(d) ShowTab(Of ucThermo)(d, "Thermometer")))
-            Assert.True(OpenDevice(f, "00A050000008",
-                Sub(d)
-                    Dim p = ShowTab(Of ucThermo)(d, "Thermometer")
-                    Assert.Equal(Gateway.Devices.First(Function(x) x.Addr = "00A050000008").Values("D3D48371BB0411E3A5E20800200C9A66#00")(6), CByte(p.nudUp.Value))
-                End Sub))
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Assert.True(OpenDevice(f, "00A050000004", Sub(d) ShowTab(Of ucThermo)(d, "Thermometer")))
+                Assert.True(OpenDevice(f, "00A050000008",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucThermo)(d, "Thermometer")
+                        Assert.Equal(Gateway.Devices.First(Function(x) x.Addr = "00A050000008").Values("D3D48371BB0411E3A5E20800200C9A66#00")(6), CByte(p.nudUp.Value))
+                    End Sub))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SecurityOfTheGsmFamilyGoesInTheGsmBlock()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.True(OpenDevice(f, "00A050000012",
-                Sub(d)
-                    Dim p = ShowTab(Of ucSecurity)(d, "Security")
-                    Click(p.chkPswd)
-                    p.txtPswd.Text = "gsm1"
-                    Click(p.btnWrite)
-                End Sub))
-            Assert.False(OpenDevice(f, "00A050000012", Sub(d) Return))
-            f.txtAdvPswd.Text = "gsm1"
-            Assert.True(OpenDevice(f, "00A050000012",
-                Sub(d)
-                    Dim p = ShowTab(Of ucSecurity)(d, "Security")
-                    Assert.True(p.chkPswd.Checked)
-                    Click(p.chkPswd)
-                    Click(p.btnWrite)
-                End Sub))
-            f.txtAdvPswd.Text = ""
-            Assert.True(OpenDevice(f, "00A050000012", Sub(d) Return))
-            Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Assert.True(OpenDevice(f, "00A050000012",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucSecurity)(d, "Security")
+                        Click(p.chkPswd)
+                        p.txtPswd.Text = "gsm1"
+                        Click(p.btnWrite)
+                    End Sub))
+                Assert.False(OpenDevice(f, "00A050000012", Sub(d) Return))
+                f.txtAdvPswd.Text = "gsm1"
+                Assert.True(OpenDevice(f, "00A050000012",
+                    Sub(d)
+                        Dim p = ShowTab(Of ucSecurity)(d, "Security")
+                        Assert.True(p.chkPswd.Checked)
+                        Click(p.chkPswd)
+                        Click(p.btnWrite)
+                    End Sub))
+                f.txtAdvPswd.Text = ""
+                Assert.True(OpenDevice(f, "00A050000012", Sub(d) Return))
+                Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub WriteOnALostLinkShowsWriteError()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.True(OpenDevice(f, "00A05000000F",
-                Sub(d)
-                    ShowTab(Of GroupBox)(d, "LED")
-                    Gateway.Drop()
-                    Click(d.btnLedWrite)
-                End Sub))
-            Assert.Contains(GetStringMsg("write_error"), Messages)
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Assert.True(OpenDevice(f, "00A05000000F",
+                    Sub(d)
+                        ShowTab(Of GroupBox)(d, "LED")
+                        Gateway.Drop()
+                        Click(d.btnLedWrite)
+                    End Sub))
+                Assert.Contains(GetStringMsg("write_error"), Messages)
+            End Sub)
     End Sub
 
     <Fact>

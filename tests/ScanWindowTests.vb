@@ -91,39 +91,33 @@ Public Class ScanWindowTests
 
     <Fact>
     Public Sub OpenDeviceReadsItsSettingsAndShowsItsTabs()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Dim tabs As New List(Of String)
-            Dim header As String = ""
-            Assert.True(OpenDevice(f, "00A050000004",
-                                   Sub(d)
-                                       tabs = d.pnlToolbox.Controls.Cast(Of Control).Select(Function(p) p.Controls.OfType(Of Label).First.Text).ToList
-                                       header = d.Text & " " & d.lblAddr.Text & " " & d.lblBatt.Text
-                                   End Sub))
-            Assert.Equal({"Bluetooth", "Security", "Alert", "Accelerometer", "Thermometer", "Hygrometer", "Data", "Firmware"}, tabs)
-            Assert.Equal("Higro 00:A0:50:00:00:04 90%", header)
-            ReadNames()
-            Assert.Equal("Higro", Names("00:A0:50:00:00:04"))
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Dim tabs As New List(Of String)
+                Dim header As String = ""
+                Assert.True(OpenDevice(f, "00A050000004",
+                                       Sub(d)
+                                           tabs = d.pnlToolbox.Controls.Cast(Of Control).Select(Function(p) p.Controls.OfType(Of Label).First.Text).ToList
+                                           header = d.Text & " " & d.lblAddr.Text & " " & d.lblBatt.Text
+                                       End Sub))
+                Assert.Equal({"Bluetooth", "Security", "Alert", "Accelerometer", "Thermometer", "Hygrometer", "Data", "Firmware"}, tabs)
+                Assert.Equal("Higro 00:A0:50:00:00:04 90%", header)
+                ReadNames()
+                Assert.Equal("Higro", Names("00:A0:50:00:00:04"))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub NonConnectableAndProtectedDevicesOpenNothing()
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.False(OpenDevice(f, "00A050000013", Sub(d) Return))
-            Assert.Equal({GetStringMsg("NonConn")}, Messages)
-            f.txtAdvPswd.Text = "wrong"
-            Assert.False(OpenDevice(f, "00A050000014", Sub(d) Return))
-            f.txtAdvPswd.Text = "secret"
-            Assert.True(OpenDevice(f, "00A050000014", Sub(d) Return))
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Assert.False(OpenDevice(f, "00A050000013", Sub(d) Return))
+                Assert.Equal({GetStringMsg("NonConn")}, Messages)
+                f.txtAdvPswd.Text = "wrong"
+                Assert.False(OpenDevice(f, "00A050000014", Sub(d) Return))
+                f.txtAdvPswd.Text = "secret"
+                Assert.True(OpenDevice(f, "00A050000014", Sub(d) Return))
+            End Sub)
     End Sub
 
 End Class

@@ -109,6 +109,19 @@ Public Module Ui
     End Function
 
     ''' <summary>
+    ''' Opens the scan window, scans, lets use work in it and closes it.
+    ''' </summary>
+    Public Sub AfterScan(ByVal use As Action(Of frmScan))
+        Dim f As frmScan = OpenScanWindow()
+        Try
+            Scan(f)
+            use(f)
+        Finally
+            CloseScanWindow(f)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Double-clicks the device's row; check runs on the device window once it is shown.
     ''' Returns whether the device window opened.
     ''' </summary>
@@ -141,16 +154,13 @@ Public Module Ui
     ''' after a new scan, opens the device again and lets check see what it reads back.
     ''' </summary>
     Public Sub WriteAndReadBack(Of T As Control)(ByVal addr As String, ByVal tab As String, ByVal change As Action(Of T), ByVal check As Action(Of T))
-        Dim f As frmScan = OpenScanWindow()
-        Try
-            Scan(f)
-            Assert.True(OpenDevice(f, addr, Sub(d) change(ShowTab(Of T)(d, tab))))
-            Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
-            Scan(f)
-            Assert.True(OpenDevice(f, addr, Sub(d) check(ShowTab(Of T)(d, tab))))
-        Finally
-            CloseScanWindow(f)
-        End Try
+        AfterScan(
+            Sub(f)
+                Assert.True(OpenDevice(f, addr, Sub(d) change(ShowTab(Of T)(d, tab))))
+                Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
+                Scan(f)
+                Assert.True(OpenDevice(f, addr, Sub(d) check(ShowTab(Of T)(d, tab))))
+            End Sub)
     End Sub
 
     Private Sub boxWatcher_Tick(sender As Object, e As EventArgs) Handles boxWatcher.Tick
