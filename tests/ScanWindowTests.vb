@@ -5,7 +5,10 @@ Public Class ScanWindowTests
 
     <Fact>
     Public Sub StartShowsTitleAfterCultureAndSelectsTheLastPort()
-        Global.calriTix.My.MySettings.Default.port = DongleStub.Gateway.GatewayName
+        Global.calriTix.My.MySettings.Default.port = ""
+        AfterScan(Sub(scanned) Return)
+        ' The next start reads the settings that the scan saved.
+        Global.calriTix.My.MySettings.Default.Reload()
         Dim f As frmScan = OpenScanWindow("pl-PL")
         Try
             Assert.Equal("mireZa Setup 4.31 PL", f.Text)

@@ -45,6 +45,7 @@ Public Module Ui
             GetType(modMireza).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
         Next
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        UseProgramConfig()
         Global.calriTix.My.MySettings.Default("ssdp_addr") = "127.0.0.1"
         Messages.Clear()
         OnDialog = Nothing
@@ -61,6 +62,19 @@ Public Module Ui
         f.Show()
         Return f
     End Function
+
+    ''' <summary>
+    ''' Mono's settings provider reads its defaults from the entry assembly's config, which here is the
+    ''' test host's: it is pointed at the program's own calriTix.exe.config, as when the program runs.
+    ''' </summary>
+    Private Sub UseProgramConfig()
+        Dim settings = Global.calriTix.My.MySettings.Default
+        If IsNothing(settings.port) Then Return ' Reading a setting makes the provider's file map.
+        Dim provider As Object = settings.Providers("LocalFileSettingsProvider")
+        Dim impl As Object = provider.GetType.GetField("impl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(provider)
+        Dim map As Configuration.ExeConfigurationFileMap = impl.GetType.GetField("exeMapCurrent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(impl)
+        map.ExeConfigFilename = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "calriTix.exe.config")
+    End Sub
 
     Public Sub CloseScanWindow(ByVal f As frmScan)
         f.Close()
@@ -167,7 +181,8 @@ Public Module Ui
         For Each w As Form In Application.OpenForms.Cast(Of Form).ToList
             If w.Visible AndAlso w.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(w.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w))
-                w.Close()
+                ' Answered on the thread that shows it, which for the lost link's box is the link's.
+                w.Invoke(New MethodInvoker(AddressOf w.Close))
             ElseIf w.Visible AndAlso TypeOf w Is frmPilot AndAlso Not IsNothing(OnInnerDialog) Then
                 Dim act As Action(Of Form) = OnInnerDialog
                 OnInnerDialog = Nothing
@@ -197,6 +212,8 @@ Public Module Ui
             Else
                 Continue For
             End If
+            ' A box from another thread may still be closing, and a disabled window does not close.
+            WaitFor(Function() w.Enabled, 5)
             w.Close()
         Next
     End Sub
