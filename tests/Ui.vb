@@ -69,7 +69,7 @@ Public Module Ui
     ''' </summary>
     Private Sub UseProgramConfig()
         Dim settings = Global.calriTix.My.MySettings.Default
-        If IsNothing(settings.port) Then Return ' Reading a setting makes the provider's file map.
+        Dim port As String = settings.port ' Reading a setting makes the provider's file map.
         Dim provider As Object = settings.Providers("LocalFileSettingsProvider")
         Dim impl As Object = provider.GetType.GetField("impl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(provider)
         Dim map As Configuration.ExeConfigurationFileMap = impl.GetType.GetField("exeMapCurrent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(impl)
