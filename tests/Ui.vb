@@ -65,7 +65,8 @@ Public Module Ui
 
     ''' <summary>
     ''' Mono's settings provider reads its defaults from the entry assembly's config, which here is the
-    ''' test host's: it is pointed at the program's own calriTix.exe.config, as when the program runs.
+    ''' test host's: it is pointed at the program's own calriTix.exe.config, as when the program runs,
+    ''' and at a user file of the tests' own, which a run starts without.
     ''' </summary>
     Private Sub UseProgramConfig()
         Dim settings = Global.calriTix.My.MySettings.Default
@@ -73,7 +74,11 @@ Public Module Ui
         Dim provider As Object = settings.Providers("LocalFileSettingsProvider")
         Dim impl As Object = provider.GetType.GetField("impl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(provider)
         Dim map As Configuration.ExeConfigurationFileMap = impl.GetType.GetField("exeMapCurrent", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(impl)
-        map.ExeConfigFilename = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "calriTix.exe.config")
+        Dim programConfig As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "calriTix.exe.config")
+        If map.ExeConfigFilename = programConfig Then Return
+        map.ExeConfigFilename = programConfig
+        map.LocalUserConfigFilename = Path.Combine(Path.GetTempPath(), "calriTix.Tests.user.config")
+        File.Delete(map.LocalUserConfigFilename)
     End Sub
 
     Public Sub CloseScanWindow(ByVal f As frmScan)
