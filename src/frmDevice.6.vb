@@ -377,11 +377,14 @@ Partial Public Class frmDevice
     'Metoda podwyzsyjacy procent paska progresu
     Public Sub ShowPiercent(ByVal percent As Byte)
         lblWait.Text = percent & "%"
+        ' Drawn at once, since the work that reports it keeps the window's thread busy.
+        lblWait.Refresh()
     End Sub
 
     'Metoda pokazyjaca programovanie
     Private Sub ShowPrograming()
         lblWait.Text = "Programowanie ..."
+        lblWait.Refresh()
     End Sub
 
     Private Sub frmDevice_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

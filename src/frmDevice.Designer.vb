@@ -809,6 +809,7 @@ Partial Class frmDevice
         '
         Me.txtGsmName.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.txtGsmName.Location = New System.Drawing.Point(138, 57)
+        Me.txtGsmName.MaxLength = 16
         Me.txtGsmName.Name = "txtGsmName"
         Me.txtGsmName.Size = New System.Drawing.Size(140, 20)
         Me.txtGsmName.TabIndex = 45

@@ -485,6 +485,12 @@ Module modMain
             Settings.ScannerRssi = CharacteristicValue(1)
             Settings.ScannerRssi <<= 8
             Settings.ScannerRssi = Settings.ScannerRssi Or CharacteristicValue(0)
+
+            'read beacon case
+            data = {&H12, 0}
+            If WriteAck(handle, data, 3000) < 0 Then Return False
+            If ReadByHandle(handleSet) <> 2 Then Return False
+            Settings.ScannerActive = CharacteristicValue(0) <> 0
         End If
 
         'lxms, lxmx, lxmm

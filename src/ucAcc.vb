@@ -79,9 +79,9 @@ Public Class ucAcc
             clbAlarm.SetItemChecked(5, False)
         End If
 
-        ' A low nibble of 1, 2 or 3 selects exactly one of items 2-4. A nibble of 0 or above 3
-        ' leaves all three unchecked.
-        Select Case (TempSensorSettings(16) And &HF) - 1
+        ' The two low bits, 1, 2 or 3, select exactly one of items 2-4; 0 leaves all three
+        ' unchecked. Bits 2-3 are the Hall alarm's (ucHall).
+        Select Case (TempSensorSettings(16) And 3) - 1
             Case 0
                 clbAlarm.SetItemChecked(2, True)
                 clbAlarm.SetItemChecked(3, False)
@@ -159,6 +159,8 @@ Public Class ucAcc
         If clbAlarm.GetItemChecked(2) = True Then baConfig(16) = 1
         If clbAlarm.GetItemChecked(3) = True Then baConfig(16) = 2
         If clbAlarm.GetItemChecked(4) = True Then baConfig(16) = 3
+        ' The Hall alarm's bits (ucHall) are kept.
+        baConfig(16) = baConfig(16) Or (TempSensorSettings(16) And &HC)
         If clbAlarm.GetItemChecked(0) = True Then baConfig(16) = baConfig(16) Or &H10
         If clbAlarm.GetItemChecked(1) = True Then baConfig(16) = baConfig(16) Or &H20
         If clbAlarm.GetItemChecked(5) = True Then baConfig(16) = baConfig(16) Or &H40

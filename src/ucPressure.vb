@@ -98,7 +98,7 @@ Public Class ucPressure
 
         ' Range modes need the upper threshold at least 1 hPa above the lower one; otherwise both
         ' fall back to 1000 and 900.
-        If nudUp.Value - nudDown.Value < 1 Then
+        If Alarm > 2 AndAlso nudUp.Value - nudDown.Value < 1 Then
             nudUp.Value = 1000
             nudDown.Value = 900
         End If
@@ -240,6 +240,8 @@ Public Class ucPressure
                 picD.Visible = False
 
                 nudUp.Enabled = True
+                ' Resets a bound that a range mode may have raised.
+                nudUp.Minimum = 261
                 nudDown.Enabled = False
 
                 lblU.Enabled = True
@@ -254,6 +256,8 @@ Public Class ucPressure
 
                 nudUp.Enabled = False
                 nudDown.Enabled = True
+                ' Resets a bound that a range mode may have lowered.
+                nudDown.Maximum = 1269
 
                 lblU.Enabled = False
                 lblD.Enabled = True

@@ -107,7 +107,7 @@ Public Class ucThermo
 
             ' The range modes need a gap of at least 1 °C, so a narrower stored pair is replaced
             ' by 20/0.
-            If (nudUp.Value - nudDown.Value) < 1 Then
+            If byAlarm > 2 AndAlso (nudUp.Value - nudDown.Value) < 1 Then
                 nudUp.Value = 20
                 nudDown.Value = 0
             End If

@@ -57,8 +57,9 @@ Public Class ucVoltage
             nudUp.Value = BitConverter.ToUInt16(VoltageSensorSettings, 6) / 1000
             nudDown.Value = BitConverter.ToUInt16(VoltageSensorSettings, 10) / 1000
         End If
-        ' Limits less than one step apart are replaced with defaults of 1 V and 0.5 V.
-        If nudUp.Value - nudDown.Value < 0.01 Then
+        ' In the range modes, limits less than one step apart are replaced with defaults of 1 V
+        ' and 0.5 V.
+        If mode > 2 AndAlso nudUp.Value - nudDown.Value < 0.01 Then
             nudUp.Value = 1
             nudDown.Value = 0.5
         End If
@@ -170,6 +171,8 @@ connectionError:
                 picUD2.Visible = False
                 picD.Visible = False
                 nudUp.Enabled = True
+                ' Resets a bound that a range mode may have raised.
+                nudUp.Minimum = 0
                 nudDown.Enabled = False
                 lblU.Enabled = True
                 lblD.Enabled = False
@@ -181,6 +184,8 @@ connectionError:
 
                 nudUp.Enabled = False
                 nudDown.Enabled = True
+                ' Resets a bound that a range mode may have lowered.
+                nudDown.Maximum = 1.3D
                 lblU.Enabled = False
                 lblD.Enabled = True
             Case 3

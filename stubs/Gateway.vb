@@ -455,6 +455,10 @@ Public Class Gateway
                     Return "OK"
                 Case MemoryUuid
                     Return Memory(data)
+                Case "2A07"
+                    ' A written level 0-7 is kept as the dBm of that level, beside the RSSI byte.
+                    Value(uuid, New Byte(1) {})(0) = CByte({-18, -14, -10, -4, -2, 2, 6, 8}(data(0)) And &HFF)
+                    Return "OK"
             End Select
             If uuid.EndsWith("#CCCD") Then
                 If data(0) = 1 Then notifying.Add(handle - 1) Else notifying.Remove(handle - 1)

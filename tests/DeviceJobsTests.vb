@@ -21,13 +21,18 @@ Public Class DeviceJobsTests
     Public Sub FirmwareUpdateSendsTheKeptFileAndTheDeviceProgramsIt()
         Global.calriTix.My.MySettings.Default.img_file = ExampleImg
         Dim shown As String = ""
+        Dim drawn As New List(Of String)
         InDevice("00A050000007",
             Sub(d)
                 Dim p = ShowTab(Of ucFirmware)(d, "Firmware")
                 shown = p.txtFile.Text
+                AddHandler d.lblWait.Paint, Sub() drawn.Add(d.lblWait.Text)
                 Click(p.btnWrite)
             End Sub)
         Assert.Equal("example.img", shown)
+        ' The progress is drawn while the image is sent.
+        Assert.Contains("25%", drawn)
+        Assert.Contains("Programowanie ...", drawn)
         Assert.Equal({GetStringMsg("success")}, Messages)
         Dim image(65535) As Byte
         Assert.True(ReadImgFile(ExampleImg, image))

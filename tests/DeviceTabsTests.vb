@@ -26,7 +26,7 @@ Public Class DeviceTabsTests
         WriteAndReadBack(Of ucBluetooth)("00A050000001", "Bluetooth",
             Sub(p)
                 p.txtName.Text = "Beacon2"
-                p.cmbPower.SelectedIndex = 2
+                p.cmbPower.SelectedIndex = 5
                 p.txtUuid.Text = "mireZa-uuid-0002"
                 p.chkLed.Checked = False
                 p.cmbAdv.SelectedIndex = 4
@@ -34,7 +34,7 @@ Public Class DeviceTabsTests
             End Sub,
             Sub(p)
                 Assert.Equal("Beacon2", p.txtName.Text)
-                Assert.Equal(2, p.cmbPower.SelectedIndex)
+                Assert.Equal(5, p.cmbPower.SelectedIndex)
                 Assert.Equal("mireZa-uuid-0002", p.txtUuid.Text.TrimEnd(ChrW(0)))
                 Assert.False(p.chkLed.Checked)
                 Assert.Equal(4, p.cmbAdv.SelectedIndex)
@@ -140,6 +140,7 @@ Public Class DeviceTabsTests
                 Assert.Equal(2, p.tbSensitivity.Value)
                 Assert.True(p.clbAlarm.GetItemChecked(0))
                 Assert.True(p.clbAlarm.GetItemChecked(3))
+                Assert.True(ShowTab(Of ucHall)(p.FindForm, "Hall sensor").chkAlarm1.Checked)
             End Sub)
     End Sub
 
@@ -148,15 +149,15 @@ Public Class DeviceTabsTests
         WriteAndReadBack(Of ucThermo)("00A050000009", "Thermometer",
             Sub(p)
                 p.cmbAlarm.SelectedIndex = 1
-                p.nudUp.Value = 25
-                p.nudDown.Value = 5
+                p.nudUp.Value = 3
+                p.nudDown.Value = 5.5D
                 p.chkThermo3.Checked = True
                 Click(p.btnWrite)
             End Sub,
             Sub(p)
                 Assert.Equal(1, p.cmbAlarm.SelectedIndex)
-                Assert.Equal(25D, p.nudUp.Value)
-                Assert.Equal(5D, p.nudDown.Value)
+                Assert.Equal(3D, p.nudUp.Value)
+                Assert.Equal(5.5D, p.nudDown.Value)
                 Assert.True(p.chkThermo3.Checked)
             End Sub)
     End Sub
@@ -312,15 +313,16 @@ Public Class DeviceTabsTests
     Public Sub VoltageTab()
         WriteAndReadBack(Of ucVoltage)("00A050000008", "Adc",
             Sub(p)
+                Assert.Equal(3, p.cmbAlarm.SelectedIndex)
                 p.cmbAlarm.SelectedIndex = 1
-                p.nudUp.Value = 1.2D
+                p.nudUp.Value = 0.5D
                 p.nudDown.Value = 0.8D
                 p.nudPower.Value = 2000
                 Click(p.btnWrite)
             End Sub,
             Sub(p)
                 Assert.Equal(1, p.cmbAlarm.SelectedIndex)
-                Assert.Equal(1.2D, p.nudUp.Value)
+                Assert.Equal(0.5D, p.nudUp.Value)
                 Assert.Equal(0.8D, p.nudDown.Value)
                 Assert.Equal(2000D, p.nudPower.Value)
             End Sub)
@@ -330,15 +332,15 @@ Public Class DeviceTabsTests
     Public Sub BarometerTab()
         WriteAndReadBack(Of ucPressure)("00A05000000A", "Barometer",
             Sub(p)
+                Assert.Equal(3, p.cmbAlarm.SelectedIndex)
                 p.cmbAlarm.SelectedIndex = 1
                 p.nudUp.Value = 1020
-                p.nudDown.Value = 980
                 Click(p.btnWrite)
             End Sub,
             Sub(p)
                 Assert.Equal(1, p.cmbAlarm.SelectedIndex)
                 Assert.Equal(1020D, p.nudUp.Value)
-                Assert.Equal(980D, p.nudDown.Value)
+                Assert.Equal(1025D, p.nudDown.Value)
             End Sub)
     End Sub
 
@@ -392,6 +394,15 @@ Public Class DeviceTabsTests
                 Assert.True(p.chkMode.Checked)
                 Assert.True(p.chkActive.Checked)
             End Sub)
+        ' The Led family reads its active flag in a branch of its own.
+        Dim active As Boolean
+        WriteAndReadBack(Of ucScanner1)("00A05000000F", "Scanner",
+            Sub(p)
+                active = Not p.chkActive.Checked
+                p.chkActive.Checked = active
+                Click(p.btnWrite)
+            End Sub,
+            Sub(p) Assert.Equal(active, p.chkActive.Checked))
     End Sub
 
     <Fact>
@@ -466,6 +477,7 @@ Public Class DeviceTabsTests
     Public Sub UartTab()
         WriteAndReadBack(Of ucUart)("00A050000011", "UART",
             Sub(p)
+                Assert.Equal("115200 bps", p.cmbSpeed.Text)
                 p.cmbSpeed.SelectedIndex = 2
                 p.cmbFrame.SelectedIndex = 1
                 p.cmbMode.SelectedIndex = 1
@@ -487,7 +499,8 @@ Public Class DeviceTabsTests
                 Click(d.btnWriteGsm)
                 Assert.Single(Messages)
                 d.txtGsmPin.Text = "4321"
-                d.txtGsmName.Text = "Garage"
+                d.txtGsmName.Text = ""
+                Type(d.txtGsmName, "GarageDoorNorthSide1")
                 d.chkGsmRoaming.Checked = True
                 Click(d.btnWriteGsm)
                 ShowTab(Of GroupBox)(d, "GPRS")
@@ -503,7 +516,8 @@ Public Class DeviceTabsTests
             Sub(p)
                 Dim d As frmDevice = p.FindForm
                 Assert.Equal("4321", d.txtGsmPin.Text)
-                Assert.Equal("Garage", d.txtGsmName.Text)
+                Assert.Equal("GarageDoorNorthS", d.txtGsmName.Text)
+                Assert.Equal("", ShowTab(Of ucScannerAlarm)(d, "Alert").txtAlarmPswd.Text)
                 Assert.True(d.chkGsmRoaming.Checked)
                 Assert.Equal("internet", d.txtGprsApn.Text)
                 Assert.Equal("http://example.org/alarm", d.txtHttpUrl.Text)

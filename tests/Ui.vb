@@ -104,6 +104,16 @@ Public Module Ui
     End Sub
 
     ''' <summary>
+    ''' Types the text into the box a key at a time, as the keyboard does.
+    ''' </summary>
+    Public Sub Type(ByVal box As TextBox, ByVal text As String)
+        Dim wndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For Each c As Char In text
+            wndProc.Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Chooses the gateway the SSDP search found, as clicking the port name does.
     ''' </summary>
     Public Sub ChooseGateway(ByVal f As frmScan)
