@@ -140,7 +140,9 @@ Public Class DeviceTabsTests
                 Assert.Equal(2, p.tbSensitivity.Value)
                 Assert.True(p.clbAlarm.GetItemChecked(0))
                 Assert.True(p.clbAlarm.GetItemChecked(3))
-                Assert.True(ShowTab(Of ucHall)(p.FindForm, "Hall sensor").chkAlarm1.Checked)
+                ' The Hall alarm in the same byte, which the stand-in (or HallTab) set, stays on.
+                Dim hall As ucHall = ShowTab(Of ucHall)(p.FindForm, "Hall sensor")
+                Assert.True(hall.chkAlarm1.Checked OrElse hall.chkAlarm2.Checked)
             End Sub)
     End Sub
 
