@@ -40,40 +40,40 @@ Partial Public Class frmDevice
 
         Debug.Print("close #3")
 
-        ' Remove and Nothing all user controls
-        If Me.Controls.Contains(ucBluetooth) = True Then Me.Controls.Remove(ucBluetooth)
+        ' Dispose and Nothing all user controls; Dispose also removes each from the form and frees
+        ' its window handle.
+        If Me.Controls.Contains(ucBluetooth) = True Then ucBluetooth.Dispose()
         ' A panel that was never added is skipped, since Contains returns False for it, including
         ' when the field is Nothing.
-        If Me.Controls.Contains(ucBeacon) = True Then Me.Controls.Remove(ucBeacon)
-        If Me.Controls.Contains(ucAccMag) = True Then Me.Controls.Remove(ucAccMag)
-        If Me.Controls.Contains(ucEnergy) = True Then Me.Controls.Remove(ucEnergy)
-        If Me.Controls.Contains(ucData) = True Then Me.Controls.Remove(ucData)
-        If Me.Controls.Contains(ucFirmware) = True Then Me.Controls.Remove(ucFirmware)
+        If Me.Controls.Contains(ucBeacon) = True Then ucBeacon.Dispose()
+        If Me.Controls.Contains(ucAccMag) = True Then ucAccMag.Dispose()
+        If Me.Controls.Contains(ucEnergy) = True Then ucEnergy.Dispose()
+        If Me.Controls.Contains(ucData) = True Then ucData.Dispose()
+        If Me.Controls.Contains(ucFirmware) = True Then ucFirmware.Dispose()
 
-        If Me.Controls.Contains(ucOut) = True Then Me.Controls.Remove(ucOut)
-        If Me.Controls.Contains(ucScanner1) = True Then Me.Controls.Remove(ucScanner1)
-        If Me.Controls.Contains(ucScanner2) = True Then Me.Controls.Remove(ucScanner2)
-        If Me.Controls.Contains(ucThermo) = True Then Me.Controls.Remove(ucThermo)
-        If Me.Controls.Contains(ucHigro) = True Then Me.Controls.Remove(ucHigro)
-        If Me.Controls.Contains(ucSecurity) = True Then Me.Controls.Remove(ucSecurity)
-        If Me.Controls.Contains(ucMag) = True Then Me.Controls.Remove(ucMag)
-        If Me.Controls.Contains(ucGsmAlarm) = True Then Me.Controls.Remove(ucGsmAlarm)
-        If Me.Controls.Contains(ucTerminal) = True Then Me.Controls.Remove(ucTerminal)
-        If Me.Controls.Contains(ucUart) = True Then Me.Controls.Remove(ucUart)
-        If Me.Controls.Contains(ucHall) = True Then Me.Controls.Remove(ucHall)
-        If Me.Controls.Contains(ucInput) = True Then Me.Controls.Remove(ucInput)
-        If Me.Controls.Contains(ucAcc) = True Then Me.Controls.Remove(ucAcc)
-        If Me.Controls.Contains(ucPressure) = True Then Me.Controls.Remove(ucPressure)
+        If Me.Controls.Contains(ucOut) = True Then ucOut.Dispose()
+        If Me.Controls.Contains(ucScanner1) = True Then ucScanner1.Dispose()
+        If Me.Controls.Contains(ucScanner2) = True Then ucScanner2.Dispose()
+        If Me.Controls.Contains(ucThermo) = True Then ucThermo.Dispose()
+        If Me.Controls.Contains(ucHigro) = True Then ucHigro.Dispose()
+        If Me.Controls.Contains(ucSecurity) = True Then ucSecurity.Dispose()
+        If Me.Controls.Contains(ucMag) = True Then ucMag.Dispose()
+        If Me.Controls.Contains(ucGsmAlarm) = True Then ucGsmAlarm.Dispose()
+        If Me.Controls.Contains(ucTerminal) = True Then ucTerminal.Dispose()
+        If Me.Controls.Contains(ucUart) = True Then ucUart.Dispose()
+        If Me.Controls.Contains(ucHall) = True Then ucHall.Dispose()
+        If Me.Controls.Contains(ucInput) = True Then ucInput.Dispose()
+        If Me.Controls.Contains(ucAcc) = True Then ucAcc.Dispose()
+        If Me.Controls.Contains(ucPressure) = True Then ucPressure.Dispose()
 
-        If Me.Controls.Contains(ucSensorAlarm) = True Then Me.Controls.Remove(ucSensorAlarm)
-        If Me.Controls.Contains(ucScannerAlarm) = True Then Me.Controls.Remove(ucScannerAlarm)
-        If Me.Controls.Contains(ucDemoNav) = True Then Me.Controls.Remove(ucDemoNav)
-        If Me.Controls.Contains(ucThermocouple) = True Then Me.Controls.Remove(ucThermocouple)
-        If Me.Controls.Contains(ucVoltage) = True Then Me.Controls.Remove(ucVoltage)
-        If Me.Controls.Contains(ucDemoVoltage) = True Then Me.Controls.Remove(ucDemoVoltage)
+        If Me.Controls.Contains(ucSensorAlarm) = True Then ucSensorAlarm.Dispose()
+        If Me.Controls.Contains(ucScannerAlarm) = True Then ucScannerAlarm.Dispose()
+        If Me.Controls.Contains(ucDemoNav) = True Then ucDemoNav.Dispose()
+        If Me.Controls.Contains(ucThermocouple) = True Then ucThermocouple.Dispose()
+        If Me.Controls.Contains(ucVoltage) = True Then ucVoltage.Dispose()
+        If Me.Controls.Contains(ucDemoVoltage) = True Then ucDemoVoltage.Dispose()
 
-        ' Remove only detaches a panel from the form. Clearing each field drops this form's own
-        ' reference to it.
+        ' Clearing each field drops this form's own reference to the disposed panel.
         ucBluetooth = Nothing
         ucBeacon = Nothing
         ucAccMag = Nothing

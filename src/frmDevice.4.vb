@@ -255,7 +255,8 @@ Partial Public Class frmDevice
             b(i + 136) = Asc(txtGprsApn.Text.Substring(i, 1))
             If b(i + 136) <= 32 Then f = True
         Next
-        b(i + 136) = 0
+        ' A 20-character APN fills its field; the roaming flag follows at 156.
+        If i < 20 Then b(i + 136) = 0
 
         ' Input is validated before MyLogin, so rejected input never causes a device login.
         If f = True Then
@@ -334,12 +335,12 @@ Partial Public Class frmDevice
         End If
 
         txtSmsNumber1.Text = ""
-        For i = 16 To 32
+        For i = 16 To 31
             If GsmSettings(i) = 0 Then Exit For
             txtSmsNumber1.Text = txtSmsNumber1.Text & Chr(GsmSettings(i))
         Next
         txtSmsNumber2.Text = ""
-        For i = 32 To 48
+        For i = 32 To 47
             If GsmSettings(i) = 0 Then Exit For
             txtSmsNumber2.Text = txtSmsNumber2.Text & Chr(GsmSettings(i))
         Next
@@ -382,12 +383,13 @@ Partial Public Class frmDevice
         For i = 0 To txtSmsNumber1.Text.Length - 1
             b(i + 16) = Asc(txtSmsNumber1.Text.Substring(i, 1))
         Next
-        If i < 17 Then b(i + 16) = 0
-        b(i + 32) = 0
+        ' A 16-character number fills its field without a terminator.
+        If i < 16 Then b(i + 16) = 0
+        b(32) = 0
         For i = 0 To txtSmsNumber2.Text.Length - 1
             b(i + 32) = Asc(txtSmsNumber2.Text.Substring(i, 1))
         Next
-        If i < 17 Then b(i + 32) = 0
+        If i < 16 Then b(i + 32) = 0
         WriteSettingsGsm(b)
     End Sub
 

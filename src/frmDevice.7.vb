@@ -334,6 +334,7 @@ Partial Public Class frmDevice
             Return False
         End If
         data(1) = 0
+        data(0) = 0
         If cmbOut2Type2.SelectedIndex = 0 Then
             data(0) = 0
         ElseIf cmbOut2Type2.SelectedIndex = 1 Then
@@ -623,7 +624,7 @@ Partial Public Class frmDevice
     Private Sub txtSmsNumber2_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         If Asc(e.KeyChar) = 13 OrElse Asc(e.KeyChar) = 8 OrElse IsNumeric(e.KeyChar) = True Then
         Else
-            If txtSmsNumber1.Text.Length = 0 Then
+            If txtSmsNumber2.Text.Length = 0 Then
                 If Asc(e.KeyChar) = 43 Then
                 Else
                     e.Handled = True

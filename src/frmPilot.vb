@@ -77,6 +77,8 @@ Public Class frmPilot
         ' at fixed offsets 0, 3 … 15, which relies on the "XX:XX:XX:XX:XX:XX" prefix, and any name
         ' in brackets is ignored.
         For Each s In chbDevices.CheckedItems
+            ' The table holds MAX_RECORDS units; later checked items are not saved.
+            If j >= MAX_RECORDS * 8 Then Exit For
             b(j) = Val("&h" + s.ToString.Substring(15, 2))
             b(j + 1) = Val("&h" + s.ToString.Substring(12, 2))
             b(j + 2) = Val("&h" + s.ToString.Substring(9, 2))
@@ -88,13 +90,16 @@ Public Class frmPilot
             j = j + 8
         Next
         ' Unused space is filled with &HFF so that Init finds the end of the list.
-        While j < &HFFF
+        While j < &H1000
             b(j) = 255
             j = j + 1
         End While
 
         Me.Cursor = Cursors.WaitCursor
-        If frmDevice.MyLogin() = False Then Err()
+        If frmDevice.MyLogin() = False Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
 
         ' The whole 4096-byte table is written to EEPROM at &HE000.
         If WriteEepromPilot(b, &HE000, &H1000) = False Then GoTo aaa

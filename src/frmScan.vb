@@ -51,10 +51,10 @@ Public Class frmScan
         If System.IO.File.Exists(FilePath & "\logo.png") Then
             picLogo.Image = New Bitmap(FilePath & "\logo.png")
 
-            If picLogo.Height <= picLogo.Height Then
+            If picLogo.Height <= pnlTitle.Height Then
                 picLogo.Top = (pnlTitle.Height - picLogo.Height) / 2.0
             Else
-                picLogo.Height = picLogo.Height
+                picLogo.Height = pnlTitle.Height
                 picLogo.Top = 0
             End If
 
@@ -155,7 +155,7 @@ Public Class frmScan
 
                 Do While Not swr.EndOfStream
                     linia = swr.ReadLine()
-                    If linia.Substring(0, 3) = "COM" Then
+                    If linia.StartsWith("COM") Then
                         collPort.Add(linia)
                     ElseIf InStr(linia, ",") > 0 Then
                         cfg = linia.Split(",")
@@ -310,8 +310,6 @@ Public Class frmScan
     Private Sub NewDeviceName(ByVal device As mireZa)
         If device.Manuf And &H8000 Then
             If devAddr.Contains(device.Addr) Then
-                devAddr.Add(device.Addr)
-
                 For i As Integer = 0 To pnlDevices.Controls.Count - 1
                     Dim infoDev As ucDevice = CType(pnlDevices.Controls(i), ucDevice)
                     If infoDev.DevAddr = device.Addr Then
@@ -565,7 +563,7 @@ Public Class frmScan
                     out = out & vbCrLf & "∑: " & outhex.ToString("0.00") & units
                 End If
 
-                If device.Data.Length > 9 Then
+                If device.Data.Length > 10 Then
                     ser = device.Data(8) >> 4
                     out = out & vbCrLf & "Batt: " & (1.8 + (ser - 2) * 0.12).ToString("0.00") & "V"
                     out = out & vbCrLf & "Foto: " & ((device.Data(8) And &HF) * 100 / 15).ToString("#0") & "%"
@@ -851,13 +849,14 @@ Public Class frmScan
             RndStr = RndStr & nonce(0).ToString("X2")
             RndStr = RndStr & nonce(1).ToString("X2")
 
+            UDP_In.Close()
             UDP_In = New System.Net.Sockets.UdpClient(1500)
             ThreadReceiveUdp = New Threading.Thread(AddressOf ReceiveUDP)
             timSsdp.Enabled = True
             ThreadReceiveUdp.Start()
 
         Catch ex As Exception
-
+            If Not IsNothing(UDP) Then UDP.Close()
         End Try
 
     End Sub
@@ -878,7 +877,7 @@ Public Class frmScan
                 If InStr(retData, "mireZa-LAN") > 0 Then
                     Debug.Print(EP.Address.ToString)
                     bg = InStr(retData, "MYNAME:")
-                    ed = InStr(bg, retData, vbCrLf)
+                    ed = InStr(bg + 1, retData, vbCrLf)
                     If (bg > 0) And ((ed - bg) > 7) Then
                         retName = Mid(retData, bg + 7, ed - bg - 7)
 
@@ -886,17 +885,21 @@ Public Class frmScan
                         If retData.Length >= (bg + 13 + 32) Then
                             retNonce = retData.Substring(bg + 13, 32)
 
-                            If retNonce = RndStr Then
-                                collPort.Add(retName)
-                                collIpAddr.Add(EP.Address.ToString, retName)
+                            ' A gateway may answer more than once; the port list is changed on
+                            ' the window's thread, which also reads and changes it.
+                            If retNonce = RndStr Then Me.Invoke(
+                                Sub()
+                                    If collIpAddr.Contains(retName) Then Return
+                                    collPort.Add(retName)
+                                    collIpAddr.Add(EP.Address.ToString, retName)
 
-                                If retName = My.Settings.port Then
-                                    collPortIndex = collPort.Count
-                                    collPortOld = collPortIndex
+                                    If retName = My.Settings.port Then
+                                        collPortIndex = collPort.Count
+                                        collPortOld = collPortIndex
 
-                                    lblPort.Text = collPort(collPortIndex)
-                                End If
-                            End If
+                                        lblPort.Text = collPort(collPortIndex)
+                                    End If
+                                End Sub)
                         End If
                     End If
                 End If

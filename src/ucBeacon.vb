@@ -25,8 +25,8 @@ Public Class ucBeacon
                     lblInfo2.Text = "Scan response frame:"
                     chkOn.Text = "Imitate othe BLE device:"
                     btnWrite.Text = "Write"
-                    msgError = "Dane mają nieprawidłowy format !"
-                    msgLen = "Ramka jest zbyt długa !"
+                    msgError = "Data has an incorrect format !"
+                    msgLen = "The frame is too long !"
             End Select
         End Set
     End Property
@@ -142,6 +142,7 @@ Public Class ucBeacon
         If (Asc(e.KeyChar) <> 8) Then 'is not backspace
             ' 92 characters is 31 bytes (31*3-1), the cap the Frame setters apply.
             If (idx >= 92) Then
+                e.Handled = True
                 Return
             End If
 
@@ -159,6 +160,9 @@ Public Class ucBeacon
 
             k = e.KeyChar
             k = k.ToUpper
+
+            ' A digit typed on a separating space goes to the next pair's first digit.
+            If (idx Mod 3 = 2 AndAlso idx < tb.Text.Length()) Then idx += 1
 
             ' At the end a "00" placeholder pair is added and one digit overwritten; for a later
             ' pair the caret steps past the new space.
@@ -204,6 +208,17 @@ Public Class ucBeacon
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWrite.Click
+        ' Pasted text is checked here: hex pairs joined by single spaces, at most 31 of them.
+        For Each frame As String In {txtFrame1.Text, txtFrame2.Text}
+            If Not System.Text.RegularExpressions.Regex.IsMatch(frame, "^([0-9A-Fa-f]{2}( [0-9A-Fa-f]{2})*)?$") Then
+                MsgBox(msgError, MsgBoxStyle.Critical)
+                Return
+            End If
+            If frame.Length > 92 Then
+                MsgBox(msgLen, MsgBoxStyle.Critical)
+                Return
+            End If
+        Next
         RaiseEvent Write()
     End Sub
 End Class

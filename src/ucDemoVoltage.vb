@@ -116,7 +116,7 @@ Public Class ucDemoVoltage
                 lblVal1.Text = GetTemperature(bdata, 0, DevManuf).ToString("0.0") + "°C"
                 lblVal2.Text = GetTemperature(bdata, 2, DevManuf).ToString("0.0") + "°C"
 
-                If IsNothing(csvFile) Then
+                If Not IsNothing(csvFile) Then
                     csvFile.WriteLine(lblVal1.Text + "; " + lblVal2.Text)
                 End If
 
@@ -128,7 +128,7 @@ Public Class ucDemoVoltage
                 lblVal1.Text = GetPressure(bdata, 0).ToString("0.0") + " hPa"
                 lblVal2.Text = GetTemperature(bdata, 2, DevManuf).ToString("0.0") + "°C"
 
-                If IsNothing(csvFile) Then
+                If Not IsNothing(csvFile) Then
                     csvFile.WriteLine(lblVal1.Text + "; " + lblVal2.Text)
                 End If
 
@@ -139,7 +139,7 @@ Public Class ucDemoVoltage
                 Next
                 lblVal1.Text = GetPressure(bdata, 0).ToString("0.0") + " hPa"
 
-                If IsNothing(csvFile) Then
+                If Not IsNothing(csvFile) Then
                     csvFile.WriteLine(lblVal1.Text)
                 End If
         End Select

@@ -39,7 +39,7 @@ Public Class ucEnergy
                     Me.cmbUnits.Items.Add("pulse")
 
                     TXT_PULSE = "pulse"
-                    TXT_ERR = "Stan licznika jest zbyt duży !"
+                    TXT_ERR = "Counter value is too large !"
 
             End Select
         End Set

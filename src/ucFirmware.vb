@@ -94,18 +94,21 @@ Public Class ucFirmware
             Exit Sub
         End If
 
-        ' InStr finds the extension anywhere in the path, and ".img" is tested first. A file
-        ' matching neither is not read, so the CRC check runs on the untouched buffer.
-        If InStr(imgName, ".img") > 0 Then
+        ' InStr finds the extension anywhere in the path, in either case, and ".img" is tested
+        ' first. A file matching neither is not correct.
+        If InStr(imgName, ".img", CompareMethod.Text) > 0 Then
             If Not ReadImgFile(imgName, FileData) Then
                 MsgBox(str_err_2, MsgBoxStyle.Critical)
                 Exit Sub
             End If
-        ElseIf InStr(imgName, ".fep") > 0 Then
+        ElseIf InStr(imgName, ".fep", CompareMethod.Text) > 0 Then
             If Not ReadFepFile(imgName, FileData) Then
                 MsgBox(str_err_2, MsgBoxStyle.Critical)
                 Exit Sub
             End If
+        Else
+            MsgBox(str_err_2, MsgBoxStyle.Critical)
+            Exit Sub
         End If
 
         ' The CRC runs only after a successful parse, so the checksum error is shown only for

@@ -36,9 +36,9 @@ Public Class ucGsmAlarm
                     clbSensor.Items.Add("magnetometru")
 
                 Case "EN"
-                    lblAlarm.Text = "Powiadamiaj przez GSM o alarmach z:"
-                    chkSign.Text = "Sprawdzaj cyfrowy podpis"
-                    lblPswd.Text = "Hasło podpisu:"
+                    lblAlarm.Text = "Notify via GSM of alerts from:"
+                    chkSign.Text = "Check the digital signature"
+                    lblPswd.Text = "Signature password:"
                     lblRange.Text = "Scan range:"
                     btnWrite.Text = "Write"
 
@@ -119,8 +119,9 @@ Public Class ucGsmAlarm
 
         '*** Password ***
         txtAlarmPswd.Text = ""
-        ' This reads at most 17 bytes, &H40 to &H50, and stops at the first zero.
-        For i As Integer = &H40 To &H50
+        ' This reads at most 16 bytes, &H40 to &H4F, and stops at the first zero. The device's
+        ' login password follows at &H50.
+        For i As Integer = &H40 To &H4F
             If GsmSettings(i) = 0 Then
                 Exit For
             End If
@@ -205,12 +206,13 @@ Public Class ucGsmAlarm
         Next
 
         '*** Password ***
-        For i = 0 To txtAlarmPswd.Text.Length - 1
+        ' At most 16 characters, the field cleared above.
+        For i = 0 To Math.Min(txtAlarmPswd.Text.Length, 16) - 1
             temp(i + &H40) = Asc(txtAlarmPswd.Text.Substring(i, 1))
         Next
-        ' After the loop, i equals the text length, so the zero ends the password right after its
-        ' last character.
-        If (i < 17) Then
+        ' After the loop, i equals the length written, so the zero ends the password right after
+        ' its last character.
+        If (i < 16) Then
             temp(i + &H40) = 0
         End If
 

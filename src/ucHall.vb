@@ -26,13 +26,6 @@ Public Class ucHall
     ''' </summary>
     Private Sub GetSettings()
 
-        'zapis do EEPROMU
-        If (TempSensorSettings(17) And &H8) <> 0 Then
-            chkEeprom.Checked = True
-        Else
-            chkEeprom.Checked = False
-        End If
-
         ' With both bits set (0x0C), this falls to Case Else and shows as no alarm.
         Select Case TempSensorSettings(16) And &HC
 
@@ -49,6 +42,14 @@ Public Class ucHall
                 chkAlarm2.Checked = False
 
         End Select
+
+        ' Set after the alarm boxes, whose CheckedChanged handlers may clear it.
+        'zapis do EEPROMU
+        If (TempSensorSettings(17) And &H8) <> 0 Then
+            chkEeprom.Checked = True
+        Else
+            chkEeprom.Checked = False
+        End If
 
     End Sub
 
@@ -94,11 +95,11 @@ Public Class ucHall
 
     ''' <summary>
     ''' Unchecking the other box fires its own handler too. The archive box stays usable only while
-    ''' an alarm is selected.
+    ''' an alarm is selected, and is cleared only when none is.
     ''' </summary>
     Private Sub chkAlarm1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAlarm1.CheckedChanged
         If chkAlarm1.Checked = True Then chkAlarm2.Checked = False
-        If chkAlarm1.Checked = False Then
+        If chkAlarm1.Checked = False AndAlso chkAlarm2.Checked = False Then
             chkEeprom.Checked = False
             chkEeprom.Enabled = False
         End If
@@ -107,7 +108,7 @@ Public Class ucHall
 
     Private Sub chkAlarm2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAlarm2.CheckedChanged
         If chkAlarm2.Checked = True Then chkAlarm1.Checked = False
-        If chkAlarm2.Checked = False Then
+        If chkAlarm2.Checked = False AndAlso chkAlarm1.Checked = False Then
             chkEeprom.Checked = False
             chkEeprom.Enabled = False
         End If

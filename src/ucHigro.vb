@@ -84,7 +84,8 @@ Public Class ucHigro
                 hum = GetHumidity(HigroSensorSettings, 10)
                 If hum > nudDown.Maximum Then hum = nudDown.Maximum
                 If hum < nudDown.Minimum Then hum = nudDown.Minimum
-
+                ' Loaded in every mode, since btnWrite_Click writes it back in every mode.
+                nudDown.Value = hum
             End If
 
             If a > 2 Then
@@ -144,7 +145,7 @@ Public Class ucHigro
         Array.Copy(HigroSensorSettings, settings, 18)
 
         'alarm mode
-        settings(5) = settings(5) And &HF0
+        settings(5) = settings(5) And &HF8
         settings(5) = settings(5) + cmbAlarm.SelectedIndex
 
         Dim hum As Single

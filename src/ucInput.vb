@@ -9,9 +9,9 @@ Public Class ucInput
                     chkEeprom.Text = "Zapisuj w pamięci zdarzenia alarmowe"
                     btnWrite.Text = "Zapisz"
                 Case "EN"
-                    chkAlarm1.Text = "Alarm gdy na wejsciu jest napięcie"
-                    chkAlarm2.Text = "Alarm gdy na wejsciu brak napięcia"
-                    chkEeprom.Text = "Zapisuj w pamięci zdarzenia alarmowe"
+                    chkAlarm1.Text = "Alert if voltage is present on the input"
+                    chkAlarm2.Text = "Alert if no voltage is present on the input"
+                    chkEeprom.Text = "Archive alerts"
                     btnWrite.Text = "Write"
             End Select
             ' Setting Language also reloads the boxes from TempSensorSettings.
@@ -20,17 +20,9 @@ Public Class ucInput
     End Property
 
     ''' <summary>
-    ''' chkEeprom is set before the alarm boxes, so their CheckedChanged handlers may clear it
-    ''' again.
+    ''' chkEeprom is set after the alarm boxes, whose CheckedChanged handlers may clear it.
     ''' </summary>
     Private Sub GetSettings()
-        'eeprom event logs
-        If (CInt(TempSensorSettings(17)) And &H8) <> 0 Then
-            chkEeprom.Checked = True
-        Else
-            chkEeprom.Checked = False
-        End If
-
         ' Bits 2-3 of byte 16 pick the mode. 0x8 gives 4 here (voltage absent) and 0x4 gives 0
         ' (voltage present). 0x0 and 0xC give -4 and 8, so neither box is checked.
         Select Case (CInt(TempSensorSettings(16)) And &HC) - &H4
@@ -44,6 +36,13 @@ Public Class ucInput
                 chkAlarm1.Checked = False
                 chkAlarm2.Checked = False
         End Select
+
+        'eeprom event logs
+        If (CInt(TempSensorSettings(17)) And &H8) <> 0 Then
+            chkEeprom.Checked = True
+        Else
+            chkEeprom.Checked = False
+        End If
     End Sub
 
     Private Sub btnWrite_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnWrite.Click
@@ -82,14 +81,14 @@ Public Class ucInput
     End Sub
 
     ''' <summary>
-    ''' Checking one alarm unchecks the other, whose handler clears and disables chkEeprom. The last
-    ''' line here then enables it again.
+    ''' Checking one alarm unchecks the other, whose handler disables chkEeprom. The last line here
+    ''' then enables it again. chkEeprom is cleared only when no alarm is left.
     ''' </summary>
     Private Sub chkAlarm1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAlarm1.CheckedChanged
         If chkAlarm1.Checked Then
             chkAlarm2.Checked = False
         End If
-        If chkAlarm1.Checked = False Then
+        If chkAlarm1.Checked = False AndAlso chkAlarm2.Checked = False Then
             chkEeprom.Checked = False
             chkEeprom.Enabled = False
         End If
@@ -100,7 +99,7 @@ Public Class ucInput
         If chkAlarm2.Checked Then
             chkAlarm1.Checked = False
         End If
-        If chkAlarm2.Checked = False Then
+        If chkAlarm2.Checked = False AndAlso chkAlarm1.Checked = False Then
             chkEeprom.Checked = False
             chkEeprom.Enabled = False
         End If

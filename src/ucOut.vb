@@ -125,7 +125,7 @@ Public Class ucOut
             cmbType2.Items.Add(STR_OUT_TYPE_3)
             cmbType2.Items.Add(STR_OUT_TYPE_4)
             cmbType2.SelectedIndex = (Settings.OutputType And &H3)
-            If (Settings.OutputType And &H0) Then
+            If (Settings.OutputType And &H3) = 2 Then
                 lblTime.Text = STR_OUT_TIME_2
             Else
                 lblTime.Text = STR_OUT_TIME_1

@@ -149,9 +149,9 @@ Public Class ucPressure
 
         Array.Copy(PressureSensorSettings, Temp, 18)
 
-        ' Keeps the upper four bits of byte 5 and puts the mode in the low nibble; the combo order
-        ' must match mode numbers 0 to 4.
-        Temp(5) = Temp(5) And &HF0      'hisorereza
+        ' Keeps bits 3 to 7 of byte 5 and puts the mode in the low three bits, as GetSettings reads
+        ' it; the combo order must match mode numbers 0 to 4.
+        Temp(5) = Temp(5) And &HF8      'hisorereza
         Temp(5) = Temp(5) + cmbAlarm.SelectedIndex
 
         If cmbAlarm.SelectedIndex = 2 Then

@@ -20,16 +20,16 @@ Public Class ucScanner2
                     lblUuid.Text = "Identyfikator UUID:"
                     chkBreak.Text = "Przerwij skanowanie po pierwszym urządzeniu"
                 Case "EN"
-                    lblTime.Text = "Czas skanowania:"
+                    lblTime.Text = "Scan time:"
                     cmbTime.Items.Add("1.5 sec.")
                     cmbTime.Items.Add("3 sec.")
                     cmbTime.Items.Add("4.5 sec.")
-                    lblRange.Text = "Zasięg skanowania:"
-                    lblDevice.Text = "Wykrywaj urządzenia:"
-                    STR_MANUF_1 = "wszystkie"
-                    STR_MANUF_2 = "inne nieznane"
-                    lblUuid.Text = "Identyfikator UUID:"
-                    chkBreak.Text = "Przerwij skanowanie po pierwszym urządzeniu"
+                    lblRange.Text = "Scan range:"
+                    lblDevice.Text = "Detect devices:"
+                    STR_MANUF_1 = "all"
+                    STR_MANUF_2 = "other unknown"
+                    lblUuid.Text = "UUID Ident:"
+                    chkBreak.Text = "Stop scanning at the first device"
             End Select
             ' GetSettings fills cmbManuf from STR_MANUF_1/2, which only this setter assigns, so
             ' Language must be set before GetSettings is called on its own.

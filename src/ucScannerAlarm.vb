@@ -129,7 +129,7 @@ Public Class ucScannerAlarm
             txtAlarmPswd.Enabled = True
             txtAlarmPswd.Text = ""
             ' The password is read as single-byte characters and stops at the first zero byte.
-            For i = 64 To 80
+            For i = 64 To 79
                 If GsmSettings(i) = 0 Then Exit For
                 txtAlarmPswd.Text &= Chr(GsmSettings(i))
             Next i
@@ -323,10 +323,11 @@ ErrAlarm:   frmDevice.MyDisconnect()
             For i = 64 To 79
                 data_gsm(i) = 0
             Next
-            For i = 0 To txtAlarmPswd.Text.Length - 1
+            ' At most 16 characters: the device's login password follows at 80.
+            For i = 0 To Math.Min(txtAlarmPswd.Text.Length, 16) - 1
                 data_gsm(i + 64) = Asc(txtAlarmPswd.Text.Substring(i, 1))
             Next
-            If i < 17 Then data_gsm(i + 64) = 0
+            If i < 16 Then data_gsm(i + 64) = 0
             frmDevice.WriteSettingsGsm(data_gsm)
         End If
     End Sub

@@ -135,8 +135,8 @@ Public Class ucSensorAlarm
             SettingsSensor(0) = Val(Me.txtPort.Text) And &HFF
             ' The port is 11 bits: the low 8 go in byte 0 and the high 3 in bits 0-2 of byte 1.
             ' For example, 1000 (&H3E8) gives &HE8 and 3, and byte 1 becomes &H0B with the flag
-            ' added. Above 2047 only the low 11 bits are kept.
-            SettingsSensor(1) = (Val(Me.txtPort.Text) And &H7FF) >> 8
+            ' added, and its upper nibble as read. Above 2047 only the low 11 bits are kept.
+            SettingsSensor(1) = SettingsSensor(1) Or ((Val(Me.txtPort.Text) And &H7FF) >> 8)
             SettingsSensor(1) = SettingsSensor(1) Or &H8
         End If
 

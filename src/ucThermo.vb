@@ -60,11 +60,11 @@ Public Class ucThermo
         Dim Val As Single
 
         ' Popup mode needs one of these model codes (high byte, with bit 3 clear) and Manuf bit 7
-        ' set.
+        ' clear, as btnWrite_Click and the range modes offered in Language take it.
         If (CurrDevice.Manuf And &HFF08) = &H9100 Or (CurrDevice.Manuf And &HFF08) = &H9200 Or _
             (CurrDevice.Manuf And &HFF08) = &H9300 Or (CurrDevice.Manuf And &HFF08) = &H9400 Or _
             (CurrDevice.Manuf And &HFF08) = &H9B00 Then
-            If (CurrDevice.Manuf And &H80) > 0 Then
+            If (CurrDevice.Manuf And &H80) = 0 Then
                 bPop = True
             End If
         End If
@@ -143,8 +143,8 @@ Public Class ucThermo
             Val = iCorrection * 0.0625
             Val = Math.Round(Val / 0.0625) * 0.0625
 
-            If iCorrection > 2 Then iCorrection = 2
-            If iCorrection < -2 Then iCorrection = -2
+            If Val > 2 Then Val = 2
+            If Val < -2 Then Val = -2
 
             nudCorrection.Value = CDec(Val)
 
@@ -158,8 +158,8 @@ Public Class ucThermo
             Val = iCorrection / 480
             Val = Math.Round(Val * 480) / 480
 
-            If iCorrection > 2 Then iCorrection = 2
-            If iCorrection < -2 Then iCorrection = -2
+            If Val > 2 Then Val = 2
+            If Val < -2 Then Val = -2
 
             nudCorrection.Value = CDec(Val)
 
@@ -174,8 +174,8 @@ Public Class ucThermo
             Val = 702.88 * iCorrection / 65536
             Val = Math.Round(Val / 0.01072509765625) * 0.01072509765625
 
-            If iCorrection > 2 Then iCorrection = 2
-            If iCorrection < -2 Then iCorrection = -2
+            If Val > 2 Then Val = 2
+            If Val < -2 Then Val = -2
 
             nudCorrection.Value = CDec(Val)
 
@@ -189,8 +189,8 @@ Public Class ucThermo
             ' the factor is 16.
             Val = BitConverter.ToInt16(TempSensorSettings, 2) / siSensorMul
 
-            If iCorrection > 5 Then iCorrection = 5
-            If iCorrection < -5 Then iCorrection = -5
+            If Val > 5 Then Val = 5
+            If Val < -5 Then Val = -5
 
             nudCorrection.Value = CDec(Val)
 
@@ -229,8 +229,8 @@ Public Class ucThermo
         Array.Copy(TempSensorSettings, byCfg, 18)
 
         'A mode
-        byCfg(5) = byCfg(5) And &HF0
-        ' The high nibble of byte 5 is kept, and the combo index (0 to 4) is the mode.
+        byCfg(5) = byCfg(5) And &HF8
+        ' Bits 3 to 7 of byte 5 are kept, and the combo index (0 to 4) is the mode.
         byCfg(5) += cmbAlarm.SelectedIndex
 
         If SecuritySettings2(1) And 4 Then
@@ -498,6 +498,8 @@ Public Class ucThermo
 
                 nudUp.Enabled = False
                 nudDown.Enabled = True
+                ' Restores the upper limit that a range mode may have lowered.
+                nudDown.Maximum = 70
 
                 lblU.Enabled = False
                 lblD.Enabled = True

@@ -101,14 +101,13 @@ Public Class ucThermocouple
         ' Starting from the cached block keeps every byte and bit this panel does not edit.
         Array.Copy(ThermocoupleSensorSettings, aData, 18)
 
-        ' This clears bits 0-4 before the type goes into bits 2-4, so bits 0-1 are written as
-        ' zero.
-        aData(4) = aData(4) And 224
+        ' This clears bits 2-4 before the type goes into them; the other bits are kept.
+        aData(4) = aData(4) And 227
 
         aData(4) = aData(4) Or (cmbType.SelectedIndex << 2)
 
-        ' The mode (0-4) fits in the cleared low nibble, so the addition acts as an OR.
-        aData(5) = aData(5) And 240
+        ' The mode (0-4) fits in the cleared low three bits, so the addition acts as an OR.
+        aData(5) = aData(5) And 248
         aData(5) = aData(5) + (cmbAlarm.SelectedIndex + 0)
 
         Dim iTmp As Short

@@ -90,8 +90,8 @@ Public Class ucVoltage
 
         Array.Copy(VoltageSensorSettings, data, 18)
 
-        ' Keeps the upper four bits of byte 5 and puts the list index, 0 to 4, in the lower four.
-        data(5) = data(5) And &HF0
+        ' Keeps bits 3 to 7 of byte 5 and puts the list index, 0 to 4, in the lower three.
+        data(5) = data(5) And &HF8
         data(5) = data(5) + cmbAlarm.SelectedIndex
         'dodaje dolny
         If cmbAlarm.SelectedIndex = 2 Then

@@ -87,6 +87,34 @@ Public Class DeviceJobsTests
     End Sub
 
     <Fact>
+    Public Sub PilotListWithAFullTableSavesItsUnits()
+        Dim mem() As Byte = Memory("00A05000000E")
+        Dim kept(&HFFF) As Byte
+        Array.Copy(mem, &HE000, kept, 0, &H1000)
+        For l As Integer = 0 To 511
+            Array.Copy(New Byte() {CByte(l And &HFF), CByte(l >> 8), &H51, 0, &HA0, 0, 0, 0}, 0, mem, &HE000 + 8 * l, 8)
+        Next
+        Try
+            InDevice("00A05000000E",
+                Sub(d)
+                    Dim p = ShowTab(Of ucOut)(d, "Output")
+                    p.chkList.Checked = True
+                    OnInnerDialog = Sub(w)
+                                        Dim pl As frmPilot = w
+                                        ' A unit found nearby is checked too, with no room left for it.
+                                        pl.chbDevices.SetItemChecked(pl.chbDevices.Items.Cast(Of String).ToList.FindIndex(Function(x) x.StartsWith("00:A0:50:00:00:04")), True)
+                                        Click(pl.btnOk)
+                                    End Sub
+                    Click(p.lblList)
+                End Sub)
+            Assert.DoesNotContain(GetStringMsg("write_error"), Messages)
+            Assert.Equal(CByte(&H51), mem(&HE000 + 8 * 511 + 2))
+        Finally
+            Array.Copy(kept, 0, mem, &HE000, &H1000)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClearingTheDataLogSetsTheDeviceClock()
         InDevice("00A050000006", Sub(d) Click(ShowTab(Of ucData)(d, "Data").btnClear))
         Assert.Contains("data log cleared, clock set to " & Date.Now.ToString("yyyy MM dd"), GatewayLog.ToString)

@@ -83,6 +83,10 @@ Public Class DeviceTabsTests
     Public Sub BeaconTab()
         WriteAndReadBack(Of ucBeacon)("00A050000001", "Beacon",
             Sub(p)
+                ' Pasted text out of pairs is refused.
+                p.txtFrame1.Text = "020106"
+                Click(p.btnWrite)
+                Assert.Equal({"Data has an incorrect format !"}, Messages)
                 p.txtFrame1.Text = "02 01 06"
                 p.txtFrame2.Text = "03 03 AA FE"
                 p.chkOn.Checked = False
@@ -187,6 +191,35 @@ Public Class DeviceTabsTests
             End Sub)
     End Sub
 
+    ' Stored values that the tab cannot choose still load: an older thermometer (Manuf bit 7
+    ' clear) offers no range modes, and a correction beyond the box's bounds shows the bound.
+    <Fact>
+    Public Sub ThermometerLoadsStoredValuesBeyondItsChoices()
+        Const Sensor As String = "D3D48371BB0411E3A5E20800200C9A66#00"
+        Dim older = Gateway.Devices.First(Function(x) x.Addr = "00A050000004")
+        Dim mode As Byte = older.Values(Sensor)(5)
+        older.Manuf = &H9300
+        older.Values(Sensor)(5) = (mode And &HF8) Or 3
+        ' 3 °C, in sixteenths.
+        Gateway.Devices.First(Function(x) x.Addr = "00A05000000B").Values(Sensor)(2) = 48
+        Gateway.Devices.First(Function(x) x.Addr = "00A05000000B").Values(Sensor)(3) = 0
+        Try
+            AfterScan(
+                Sub(f)
+                    Assert.True(OpenDevice(f, "00A050000004",
+                        Sub(d)
+                            Dim p = ShowTab(Of ucThermo)(d, "Thermometer")
+                            Assert.Equal(3, p.cmbAlarm.Items.Count)
+                            Assert.Equal(0, p.cmbAlarm.SelectedIndex)
+                        End Sub))
+                    Assert.True(OpenDevice(f, "00A05000000B", Sub(d) Assert.Equal(2D, ShowTab(Of ucThermo)(d, "Thermometer").nudCorrection.Value)))
+                End Sub)
+        Finally
+            older.Manuf = &H9380
+            older.Values(Sensor)(5) = mode
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AdcFamilyReadsItsOwnThermometerSettings()
         AfterScan(
@@ -254,6 +287,13 @@ Public Class DeviceTabsTests
                 Assert.Equal(55D, Math.Round(p.nudUp.Value))
                 Assert.Equal(20D, Math.Round(p.nudDown.Value))
             End Sub)
+        ' The lower level, unused by "greater than", is still loaded, since it is written back.
+        WriteAndReadBack(Of ucHigro)("00A050000004", "Hygrometer",
+            Sub(p)
+                p.cmbAlarm.SelectedIndex = 1
+                Click(p.btnWrite)
+            End Sub,
+            Sub(p) Assert.Equal(20D, Math.Round(p.nudDown.Value)))
     End Sub
 
     <Fact>
@@ -266,6 +306,9 @@ Public Class DeviceTabsTests
             End Sub,
             Sub(p)
                 Assert.True(p.chkAlarm2.Checked)
+                Assert.True(p.chkEeprom.Checked)
+                ' Switching to the other alarm keeps the archive box.
+                p.chkAlarm1.Checked = True
                 Assert.True(p.chkEeprom.Checked)
             End Sub)
     End Sub
@@ -292,13 +335,21 @@ Public Class DeviceTabsTests
             Sub(p)
                 Assert.True(p.gbInput.Visible)
                 p.chkAlarm1.Checked = True
+                p.chkEeprom.Checked = True
+                p.chkAlarm2.Checked = True
+                p.chkAlarm1.Checked = True
                 Click(p.btnWrite)
             End Sub,
-            Sub(p) Assert.True(p.chkAlarm1.Checked))
+            Sub(p)
+                Assert.True(p.chkAlarm1.Checked)
+                Assert.True(p.chkEeprom.Checked)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SensorAlarmTab()
+        Dim adc = Gateway.Devices.First(Function(x) x.Addr = "00A050000008")
+        adc.Values("D3D48371BB0411E3A5E20800200C9A66#00")(1) = &H50
         WriteAndReadBack(Of ucSensorAlarm)("00A050000008", "Alert",
             Sub(p)
                 p.rbPort.Checked = True
@@ -309,6 +360,8 @@ Public Class DeviceTabsTests
                 Assert.True(p.rbPort.Checked)
                 Assert.Equal("1500", p.txtPort.Text)
             End Sub)
+        ' The upper nibble of byte 1 is not the panel's.
+        Assert.Equal(&H50, adc.Values("D3D48371BB0411E3A5E20800200C9A66#00")(1) And &HF0)
     End Sub
 
     <Fact>
@@ -348,6 +401,8 @@ Public Class DeviceTabsTests
 
     <Fact>
     Public Sub ThermocoupleTab()
+        Dim thermocouple = Gateway.Devices.First(Function(x) x.Addr = "00A05000000B")
+        thermocouple.Values("D3D48371BB0411E3A5E20800200C9A66#04")(4) = 1
         WriteAndReadBack(Of ucThermocouple)("00A05000000B", "Thermocouple",
             Sub(p)
                 p.cmbType.SelectedIndex = 2
@@ -362,6 +417,8 @@ Public Class DeviceTabsTests
                 Assert.Equal("400", p.txtUp.Text)
                 Assert.Equal("100", p.txtDown.Text)
             End Sub)
+        ' Bits 0-1 of byte 4 are not the panel's.
+        Assert.Equal(1, thermocouple.Values("D3D48371BB0411E3A5E20800200C9A66#04")(4) And 3)
     End Sub
 
     <Fact>
@@ -379,6 +436,7 @@ Public Class DeviceTabsTests
                 Assert.Equal(2, p.cmbTime.SelectedIndex)
                 Assert.True(p.chkBreak.Checked)
                 Assert.Equal("NAV-0002", p.txtUuid.Text.TrimEnd(ChrW(0)))
+                Assert.Equal("Scan range:", p.lblRange.Text)
             End Sub)
     End Sub
 
@@ -506,8 +564,12 @@ Public Class DeviceTabsTests
                 d.chkGsmRoaming.Checked = True
                 Click(d.btnWriteGsm)
                 ShowTab(Of GroupBox)(d, "GPRS")
-                d.txtGprsApn.Text = "internet"
+                d.txtGprsApn.Text = "internet.example.com"
                 Click(d.btnWriteGprs)
+                ShowTab(Of GroupBox)(d, "SMS/CLIP")
+                d.txtSmsNumber1.Text = "+481234567890123"
+                d.txtSmsNumber2.Text = "0048987654321098"
+                Click(d.btnSmsWrite)
                 ShowTab(Of GroupBox)(d, "HTTP")
                 d.txtHttpUrl.Text = New String("u"c, 97)
                 Click(d.btnWriteHttp)
@@ -519,10 +581,17 @@ Public Class DeviceTabsTests
                 Dim d As frmDevice = p.FindForm
                 Assert.Equal("4321", d.txtGsmPin.Text)
                 Assert.Equal("GarageDoorNorthS", d.txtGsmName.Text)
-                Assert.Equal("", ShowTab(Of ucScannerAlarm)(d, "Alert").txtAlarmPswd.Text)
                 Assert.True(d.chkGsmRoaming.Checked)
-                Assert.Equal("internet", d.txtGprsApn.Text)
+                Assert.Equal("internet.example.com", d.txtGprsApn.Text)
                 Assert.Equal("http://example.org/alarm", d.txtHttpUrl.Text)
+                Assert.Equal("+481234567890123", d.txtSmsNumber1.Text)
+                Assert.Equal("0048987654321098", d.txtSmsNumber2.Text)
+                ' A long alarm password stays in its 16 bytes, before the login password's.
+                Dim alert = ShowTab(Of ucScannerAlarm)(d, "Alert")
+                Assert.Equal("", alert.txtAlarmPswd.Text)
+                Type(alert.txtAlarmPswd, "AlarmPasswordIsLong")
+                Click(alert.btnWrite)
+                Assert.Equal(CByte(0), Gateway.Devices.First(Function(x) x.Addr = "00A050000012").Values("GSM")(80))
             End Sub)
     End Sub
 

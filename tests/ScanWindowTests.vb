@@ -53,6 +53,42 @@ Public Class ScanWindowTests
     End Sub
 
     <Fact>
+    Public Sub InterfacesFileWithAnEmptyLineAddsItsGateway()
+        Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "interfaces.txt")
+        IO.File.WriteAllText(file, vbCrLf & "lan,127.0.0.1" & vbCrLf)
+        Try
+            Dim f As frmScan = OpenScanWindow()
+            Try
+                Assert.Contains("lan", PortNames(f))
+            Finally
+                CloseScanWindow(f)
+            End Try
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachGatewayIsListedOnceWhateverElseAnswers()
+        Dim f As frmScan = OpenScanWindow()
+        Try
+            Dim nonce As String = GetType(frmScan).GetField("RndStr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+            Dim second As String = "SERVER: mireZa-LAN" & vbCrLf & "MYNAME:second" & vbCrLf & "RE.mireZa.pl: " & nonce & vbCrLf
+            ' A reply without a name, then another gateway that answers twice, before the stand-in.
+            Using udp As New Net.Sockets.UdpClient
+                For Each reply As String In {"SERVER: mireZa-LAN" & vbCrLf, second, second}
+                    udp.Send(Text.Encoding.ASCII.GetBytes(reply), reply.Length, "127.0.0.1", 1500)
+                Next
+            End Using
+            Assert.True(WaitFor(Function() PortNames(f).Contains(DongleStub.Gateway.GatewayName) AndAlso PortNames(f).Contains("second")))
+            Threading.Thread.Sleep(200)
+            Assert.Equal(3, PortCount(f))
+        Finally
+            CloseScanWindow(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ScanListsEveryDeviceStrongestFirstAndSavesThePort()
         Global.calriTix.My.MySettings.Default.port = ""
         Dim f As frmScan = OpenScanWindow()
@@ -98,11 +134,16 @@ Public Class ScanWindowTests
             Sub(f)
                 Dim tabs As New List(Of String)
                 Dim header As String = ""
+                Dim panels As New List(Of UserControl)
                 Assert.True(OpenDevice(f, "00A050000004",
                                        Sub(d)
                                            tabs = d.pnlToolbox.Controls.Cast(Of Control).Select(Function(p) p.Controls.OfType(Of Label).First.Text).ToList
                                            header = d.Text & " " & d.lblAddr.Text & " " & d.lblBatt.Text
+                                           panels = d.Controls.OfType(Of UserControl).ToList
                                        End Sub))
+                ' Closing the window frees its panels.
+                Assert.NotEmpty(panels)
+                Assert.All(panels, Sub(p) Assert.True(p.IsDisposed))
                 Assert.Equal({"Bluetooth", "Security", "Alert", "Accelerometer", "Thermometer", "Hygrometer", "Data", "Firmware"}, tabs)
                 Assert.Equal("Higro 00:A0:50:00:00:04 90%", header)
                 ReadNames()

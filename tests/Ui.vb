@@ -124,7 +124,11 @@ Public Module Ui
     End Sub
 
     Public Function PortCount(ByVal f As frmScan) As Integer
-        Return CType(GetType(frmScan).GetField("collPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Collection).Count
+        Return PortNames(f).Count
+    End Function
+
+    Public Function PortNames(ByVal f As frmScan) As List(Of String)
+        Return CType(GetType(frmScan).GetField("collPort", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Collection).Cast(Of String).ToList
     End Function
 
     ''' <summary>
