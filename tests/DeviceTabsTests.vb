@@ -201,8 +201,9 @@ Public Class DeviceTabsTests
         older.Manuf = &H9300
         older.Values(Sensor)(5) = (mode And &HF8) Or 3
         ' 3 °C, in sixteenths.
-        Gateway.Devices.First(Function(x) x.Addr = "00A05000000B").Values(Sensor)(2) = 48
-        Gateway.Devices.First(Function(x) x.Addr = "00A05000000B").Values(Sensor)(3) = 0
+        Dim correction() As Byte = Gateway.Devices.First(Function(x) x.Addr = "00A05000000B").Values(Sensor)
+        correction(2) = 48
+        correction(3) = 0
         Try
             AfterScan(
                 Sub(f)
