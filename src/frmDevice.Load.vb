@@ -431,16 +431,16 @@ Partial Public Class frmDevice
 
         ' Every settings group box shares this one position, so they lie on top of each other in
         ' the same area.
-        gbSecurity.Location = New Point(148, 58)
-        gbScanner.Location = New Point(148, 58)
-        gbAcc.Location = New Point(148, 58)
-        gbOut2.Location = New Point(148, 58)
-        gbLed.Location = New Point(148, 58)
-        gbGsm.Location = New Point(148, 58)
-        gbSms.Location = New Point(148, 58)
-        gbAlarm.Location = New Point(148, 58)
-        gbHttp.Location = New Point(148, 58)
-        gbGprs.Location = New Point(148, 58)
+        gbSecurity.Location = UCL
+        gbScanner.Location = UCL
+        gbAcc.Location = UCL
+        gbOut2.Location = UCL
+        gbLed.Location = UCL
+        gbGsm.Location = UCL
+        gbSms.Location = UCL
+        gbAlarm.Location = UCL
+        gbHttp.Location = UCL
+        gbGprs.Location = UCL
         Me.Width = 466
         ' Each handler is attached only when its control exists.
         If Not IsNothing(Me.ucAccMag) Then AddHandler Me.ucAccMag.Write, AddressOf Me.ucAccMag_Write

@@ -53,10 +53,9 @@ Partial Class frmDevice
     ''' </summary>
     Private imgName As String
     ''' <summary>
-    ''' Typed as Object, so the Point(148, 58) is held boxed and must be converted back to Point
-    ''' wherever a location is expected.
+    ''' Where every settings panel and group box stands.
     ''' </summary>
-    Private UCL As Object = New Point(148, 58)
+    Private UCL As Point = New Point(148, 58)
     ''' <summary>
     ''' None of these panel fields has an initializer, so each stays Nothing until assigned; code
     ''' that shows a panel must create it or check for Nothing first.
