@@ -55,7 +55,7 @@ Partial Public Class frmDevice
     ''' </summary>
     Private Sub ucScanner1_Write()
         Dim b() As Byte
-        Dim u16 As UInt16
+        Dim h_data As UInt16
         Dim h_config As UInt16
 
         If MyLogin() = False Then Exit Sub
@@ -67,19 +67,19 @@ Partial Public Class frmDevice
 
         If ReadByUuid("56D9E5C1A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then GoTo write_error
 
-        u16 = modMireza.CharacteristicHandle
+        h_data = modMireza.CharacteristicHandle
 
         lblWait.Text = "40%"
         b = {&H2, &H0}
         If WriteAck(h_config, b, 3000) <> 1 Then GoTo write_error
         b = BitConverter.GetBytes(ucScanner1.ScannerMode)
-        If WriteAck(u16, b, 3000) <> 1 Then GoTo write_error
+        If WriteAck(h_data, b, 3000) <> 1 Then GoTo write_error
 
         b = {&H12, &H0}
         If WriteAck(h_config, b, 3000) <> 1 Then GoTo write_error
         ' The value at selector &H12 is read first so that it can be changed rather than replaced.
         ' This read must return 2 to continue.
-        If ReadByHandle(u16) <> 2 Then GoTo write_error
+        If ReadByHandle(h_data) <> 2 Then GoTo write_error
 
         ' Mode 3 forces the active flag to 1, whatever ScannerActive says.
         If ucScanner1.ScannerMode = 3 Then
@@ -92,13 +92,13 @@ Partial Public Class frmDevice
 
         ' Only byte 0 was set, so the other bytes of CharacteristicValue are written back as they
         ' stood.
-        If WriteAck(u16, CharacteristicValue, 3000) <> 1 Then GoTo write_error
+        If WriteAck(h_data, CharacteristicValue, 3000) <> 1 Then GoTo write_error
 
         lblWait.Text = "60%"
         b = {&H16, &H0}
         If WriteAck(h_config, b, 3000) <> 1 Then GoTo write_error
         b = BitConverter.GetBytes(ucScanner1.ScannerRssi)
-        If WriteAck(u16, b, 3000) <> 1 Then GoTo write_error
+        If WriteAck(h_data, b, 3000) <> 1 Then GoTo write_error
 
         MyDisconnect()
         Exit Sub
@@ -113,7 +113,7 @@ write_error:
     ''' Settings must have at least two bytes.
     ''' </summary>
     Private Sub ucSecurity_Write()
-        Dim u16 As UInt16
+        Dim handle As UInt16
         Dim s As String
         Dim b1() As Byte
         Dim b() As Byte
@@ -168,7 +168,7 @@ write_error:
         lblWait.Text = "30%"
         If ReadByUuid("A477E47694DF4E22A81BCF8A6748898C", 1, 65535) < 0 Then GoTo write_error
 
-        u16 = modMireza.CharacteristicHandle
+        handle = modMireza.CharacteristicHandle
 
         If (b(1) And 1) <> 0 Then
             lblWait.Text = "50%"
@@ -179,14 +179,14 @@ write_error:
                 s = s & Chr(0)
             End While
             b1 = System.Text.Encoding.Default.GetBytes(s)
-            If WriteAck(u16, b1, 3000) <> 1 Then GoTo write_error
+            If WriteAck(handle, b1, 3000) <> 1 Then GoTo write_error
         Else
             b1 = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
-            If WriteAck(u16, b1, 3000) <> 1 Then GoTo write_error
+            If WriteAck(handle, b1, 3000) <> 1 Then GoTo write_error
         End If
 
         lblWait.Text = "70%"
-        If WriteAck(u16, b, 3000) <> 1 Then GoTo write_error
+        If WriteAck(handle, b, 3000) <> 1 Then GoTo write_error
 
         ' The cached copy is updated only after the password and settings writes have both
         ' succeeded.

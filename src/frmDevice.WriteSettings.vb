@@ -6,20 +6,20 @@ Partial Public Class frmDevice
     'Scanner
     Private Function WriteSettingsScanner() As Boolean
         lblWait.Text = "15%"
-        ' Every value below is sent as a pair: first a two-byte selector to sck, then the value to
-        ' sc. Keep each pair together and in this order.
+        ' Every value below is sent as a pair: first a two-byte selector to h_config, then the
+        ' value to h_data. Keep each pair together and in this order.
         If modMireza.ReadByUuid("56D9E5C2A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim sck As UInt16 = modMireza.CharacteristicHandle
+        Dim h_config As UInt16 = modMireza.CharacteristicHandle
         If modMireza.ReadByUuid("56D9E5C1A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
         Dim data() As Byte
-        Dim sc As UInt16 = modMireza.CharacteristicHandle
+        Dim h_data As UInt16 = modMireza.CharacteristicHandle
         lblWait.Text = "30%"
         data = {&H10, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data = {&H0, &H0}
@@ -33,12 +33,12 @@ Partial Public Class frmDevice
                     data = {&H0, &H80}
             End Select
         End If
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "45%"
         data = {&H11, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' Shorter text is padded with NUL to 16 bytes; longer text is sent at full length.
@@ -46,15 +46,13 @@ Partial Public Class frmDevice
         While s.Length < 16
             s = s + vbNullChar
         End While
-        ' ASCIIEncoding.Default resolves to Encoding.Default, the system ANSI code page, not
-        ' ASCII.
-        Dim d() = System.Text.ASCIIEncoding.Default.GetBytes(s)
-        If modMireza.WriteAck(sc, d, 3000UI) <> 1 Then
+        ' Encoding.Default is the system ANSI code page, not ASCII.
+        If modMireza.WriteAck(h_data, System.Text.Encoding.Default.GetBytes(s), 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "60%"
         data = {&H15, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' This is a little-endian 16-bit value: &H05DC = 1500, &H0BB8 = 3000, &H1194 = 4500. Any
@@ -67,12 +65,12 @@ Partial Public Class frmDevice
             Case Else
                 data = {&H94, &H11}
         End Select
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "75%"
         data = {&H16, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' These are signed little-endian 16-bit values. Indexes 1 to 6 give -63, -69, -75, -83,
@@ -94,12 +92,12 @@ Partial Public Class frmDevice
                 data = {&HC9, &HFF}
         End Select
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "90%"
         data = {&H17, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' Checked sends 2, unchecked sends 1.
@@ -109,7 +107,7 @@ Partial Public Class frmDevice
             data = {&H1, &H0}
         End If
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
 
@@ -254,13 +252,13 @@ Partial Public Class frmDevice
         If modMireza.ReadByUuid("D3D48371BB0411E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim snk As UInt16 = modMireza.CharacteristicHandle
+        Dim handle As UInt16 = modMireza.CharacteristicHandle
         data(0) = 0
         data(1) = type
-        If modMireza.WriteAck(snk, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(handle, data, 3000UI) <> 1 Then
             Return False
         End If
-        If modMireza.WriteAck(snk, b, 3000UI) <> 1 Then
+        If modMireza.WriteAck(handle, b, 3000UI) <> 1 Then
             Return False
         End If
         ' Byte 17 is common to every sensor block, so after a successful write it is copied into
@@ -292,14 +290,14 @@ Partial Public Class frmDevice
         If modMireza.ReadByUuid("56D9E5C2A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim sck As UInt16 = modMireza.CharacteristicHandle
+        Dim h_config As UInt16 = modMireza.CharacteristicHandle
         If modMireza.ReadByUuid("56D9E5C1A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim sc As UInt16 = modMireza.CharacteristicHandle
+        Dim h_data As UInt16 = modMireza.CharacteristicHandle
         lblWait.Text = "15%"
         data = {&H3, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' This reuses the two-byte selector array. Bit 0 follows chkOut2Ack; bit 1 is set when
@@ -313,24 +311,24 @@ Partial Public Class frmDevice
             data(0) = data(0) Or 2
         End If
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "30%"
         data = {&H20, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data(1) = 0
         ' Only bit 0 of the index is kept, so no selection (-1) also gives 1.
         data(0) = cmbOut2Type1.SelectedIndex And &H1
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "45%"
         data = {&H21, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data(1) = 0
@@ -341,12 +339,12 @@ Partial Public Class frmDevice
             data(0) = 2
         End If
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "60%"
         data = {&H22, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         ' ReDim without Preserve zeroes all four bytes, so no selection sends 0.
@@ -430,12 +428,12 @@ Partial Public Class frmDevice
                 data(0) = &H0
         End Select
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "80%"
         data = {&H23, &H0}
-        If modMireza.WriteAck(sck, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data(1) = 0
@@ -448,7 +446,7 @@ Partial Public Class frmDevice
             End If
         Next
 
-        If modMireza.WriteAck(sc, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
 
@@ -473,14 +471,14 @@ Partial Public Class frmDevice
         If modMireza.ReadByUuid("56D9E5C2A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim snk As UInt16 = modMireza.CharacteristicHandle
+        Dim h_config As UInt16 = modMireza.CharacteristicHandle
         If modMireza.ReadByUuid("56D9E5C1A5F811E3A5E20800200C9A66", 1, 65535) < 0 Then
             Return False
         End If
-        Dim sp As UInt16 = modMireza.CharacteristicHandle
+        Dim h_data As UInt16 = modMireza.CharacteristicHandle
         lblWait.Text = "50%"
         data = {&H3, &H0}
-        If modMireza.WriteAck(snk, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data(0) = 0
@@ -499,12 +497,12 @@ Partial Public Class frmDevice
             End If
         Next
 
-        If modMireza.WriteAck(sp, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
         lblWait.Text = "75%"
         data = {&H4, &H0}
-        If modMireza.WriteAck(snk, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_config, data, 3000UI) <> 1 Then
             Return False
         End If
         data(1) = 0
@@ -516,7 +514,7 @@ Partial Public Class frmDevice
             End If
         Next
 
-        If modMireza.WriteAck(sp, data, 3000UI) <> 1 Then
+        If modMireza.WriteAck(h_data, data, 3000UI) <> 1 Then
             Return False
         End If
 
@@ -673,10 +671,10 @@ Partial Public Class frmDevice
         If modMireza.ReadByUuid("04710C444C624DE89C1BC439689D1886", 1, 65535) < 0 Then
             er = True
         Else
-            Dim snk As UInt16 = modMireza.CharacteristicHandle
+            Dim handle As UInt16 = modMireza.CharacteristicHandle
             ' This is written with no selector. MagSettings is updated only on success, after the
             ' link is closed.
-            If modMireza.WriteAck(snk, data, 3000UI) < 1 Then
+            If modMireza.WriteAck(handle, data, 3000UI) < 1 Then
                 er = True
             End If
         End If
@@ -698,46 +696,46 @@ Partial Public Class frmDevice
             GoTo Err
         End If
         BeaconSettings = modMireza.CharacteristicValue(0)
-        Dim sk As UInt16 = modMireza.CharacteristicHandle
+        Dim handle As UInt16 = modMireza.CharacteristicHandle
         Dim data() As Byte
         ' Each frame is sent as a command byte, then the two 16-byte halves of the 32-byte frame,
         ' then &H80. Frame1 and Frame2 must have at least 32 bytes.
         data = {&H4}
         ' Only negative results go to Err; in this method a result of 0 counts as success.
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         ReDim data(15)
         Array.Copy(ucBeacon.Frame1, 0, data, 0, 16)
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         Array.Copy(ucBeacon.Frame1, 16, data, 0, 16)
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         data = {&H80}
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         ' The cache is updated as soon as this frame is sent, so a later failure leaves
         ' BeaconFrame1 already changed.
         Array.Copy(ucBeacon.Frame1, BeaconFrame1, 32)
         data = {&H8}
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         ReDim data(15)
         Array.Copy(ucBeacon.Frame2, 0, data, 0, 16)
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         Array.Copy(ucBeacon.Frame2, 16, data, 0, 16)
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         data = {&H80}
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         Array.Copy(ucBeacon.Frame2, BeaconFrame2, 32)
@@ -746,7 +744,7 @@ Partial Public Class frmDevice
         If ucBeacon.En Then
             data(0) = &H81
         End If
-        If modMireza.WriteAck(sk, data, 3000UI) < 0 Then
+        If modMireza.WriteAck(handle, data, 3000UI) < 0 Then
             GoTo Err
         End If
         MyDisconnect()
