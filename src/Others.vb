@@ -4,12 +4,10 @@ Friend Class ListViewItemComparer
     Implements IComparer
 
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        Dim returnVal As Integer = -1
         ' Every item's Tag must be a string of at least 12 characters, or this throws. Comparison
         ' is culture-sensitive and ignores the first 12 characters.
-        returnVal = [String].Compare(DirectCast(x, ListViewItem).Tag.Substring(12),
-                                     DirectCast(y, ListViewItem).Tag.Substring(12))
-        Return returnVal
+        Return [String].Compare(DirectCast(x, ListViewItem).Tag.Substring(12),
+                                DirectCast(y, ListViewItem).Tag.Substring(12))
     End Function
 End Class
 ''' This class is used to control the Windows Form 

@@ -88,8 +88,6 @@ Partial Public Class frmDevice
     'frmGsm *********************************************************************************************************
 
     Private Sub MakeMenuSecurityGsm()
-        Dim data(1) As Byte
-
         SecuritySettings1(1) = GsmSettings(102)
         SecuritySettings1(0) = 0
     End Sub

@@ -352,7 +352,6 @@ Partial Public Class frmDevice
     ''' </summary>
     Private Sub onMenuClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim ctrl As Control
-        Dim lStore As New List(Of Pbox)
         ctrl = sender
         Dim mnu As menuTab = CType(ctrl.Tag, menuTab)
         SetMenu(mnu)

@@ -565,7 +565,7 @@ Public Class ucDevice
         ' and 15 gives 3.36V.
         If value > 1 Then
             v = CInt(value) - 2
-            lblBatt.Text = (CDbl(1.8 + (v * 0.12))).ToString("0.00") & "V"
+            lblBatt.Text = (1.8 + (v * 0.12)).ToString("0.00") & "V"
             lblBatt.ForeColor = Color.Black
         Else
             ' Levels 0 and 1 show only a status. Every call in DevData passes alarm False, so they
@@ -784,13 +784,13 @@ Public Class ucDevice
         Else
             ' Each axis is a 5-bit field (bits 10-14, 5-9, 0-4). When bit 4 is set, 31 is
             ' subtracted, so 0x1F shows as 0 and 0x10 as -15.
-            v = CType((value >> 10) And &H1F, Integer)
+            v = (value >> 10) And &H1F
             If (v And &H10) > 0 Then v -= 31
             lblAcc.Text = "[" & v.ToString
-            v = CType((value >> 5) And &H1F, Integer)
+            v = (value >> 5) And &H1F
             If (v And &H10) > 0 Then v -= 31
             lblAcc.Text &= "," & v.ToString
-            v = CType(value And &H1F, Integer)
+            v = value And &H1F
             If (v And &H10) > 0 Then v -= 31
             lblAcc.Text &= "," & v.ToString & "]"
             lblAcc.ForeColor = Color.Black

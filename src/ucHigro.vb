@@ -148,7 +148,6 @@ Public Class ucHigro
         settings(5) = settings(5) And &HF8
         settings(5) = settings(5) + cmbAlarm.SelectedIndex
 
-        Dim hum As Single
         Dim t As Short
 
         If (CurrDevice.Manuf And &H80) = 0 And cmbAlarm.SelectedIndex = 2 Then

@@ -39,7 +39,6 @@ Public Class ucVoltage
         ' The mode sits in the low three bits of byte 5. Values above 4 have no list entry and
         ' fall back to 0.
         Dim mode As Byte = VoltageSensorSettings(5) And &H7
-        Dim temp As Single
 
         If mode > 4 Then mode = 0
         SetAlarmMode(mode)
@@ -86,7 +85,7 @@ Public Class ucVoltage
     End Sub
 
     Private Sub btnWrite_Click(sender As Object, e As EventArgs) Handles btnWrite.Click
-        Dim data(17) As Byte, temp As Single, dataTemp As Int16
+        Dim data(17) As Byte, dataTemp As Int16
 
         Array.Copy(VoltageSensorSettings, data, 18)
 
