@@ -426,11 +426,11 @@ Public Class frmScan
             Return out
         End If
 
-        Dim mireZaAdv As UShort = device.Manuf And &HFF00
+        Dim family As UShort = device.Manuf And &HFF00
 
-        Select Case mireZaAdv
+        Select Case family
             Case &H9300
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 out = out & vbCrLf & "Humidity: " & GetHumidity(device.Data, 8).ToString("#0.00") & "%"
                 ser = BitConverter.ToUInt16(device.Data, 4)
                 If (ser And &H8000) Then
@@ -457,7 +457,7 @@ Public Class frmScan
                 End If
 
             Case &H9200
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 ser = BitConverter.ToUInt16(device.Data, 4)
                 If (ser And &H8000) Then
                     out = out & vbCrLf & "XYZ: " & "[?,?,?]"
@@ -483,11 +483,11 @@ Public Class frmScan
                 End If
 
             Case &H9A00
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
 
 
             Case &H9B00
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
 
                 out3 = device.Manuf And &HF0
                 If out3 = &HA0 Then
@@ -505,12 +505,12 @@ Public Class frmScan
                 End If
 
             Case &H9600
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 out = out & vbCrLf & "Out: " & (device.Manuf And 1).ToString
 
 
             Case &H9100, &H9400
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 ser = BitConverter.ToUInt16(device.Data, 4)
                 If (ser And &H8000) Then
                     out = out & vbCrLf & "XYZ: " & "[?,?,?]"
@@ -579,19 +579,19 @@ Public Class frmScan
                 out = out & vbCrLf & "Mz:" & GetReverseInt16(device.Data, 11).ToString
 
             Case &H9C00
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 out = out & vbCrLf & "Press: " & GetPressure(device.Data, 4).ToString("#0.0") & " hPa"
 
 
             Case &H9D00
-                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, mireZaAdv).ToString("#0.00") & "°C"
+                out = out & vbCrLf & "Temp: " & GetTemperature(device.Data, 6, family).ToString("#0.00") & "°C"
                 out = out & vbCrLf & "Humidity: " & GetHumidity(device.Data, 8).ToString("#0.00") & "%"
                 out = out & vbCrLf & "Press: " & GetPressure(device.Data, 4).ToString("#0.0") & " hPa"
 
         End Select
 
-        ' mireZaAdv
-        If (mireZaAdv And &HF000) = &H9000 Then
+        ' The 9xxx families
+        If (family And &HF000) = &H9000 Then
             ' Batt
             Dim batt As Byte = BitConverter.ToUInt16(device.Data, 0) >> 12
             If (batt > 1) Then
