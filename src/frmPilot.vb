@@ -57,7 +57,7 @@ Public Class frmPilot
     ''' <summary>
     ''' The bytes are printed in reverse: 55 44 33 22 11 00 gives "00:11:22:33:44:55".
     ''' </summary>
-    Private Function GetAddr(ByRef b() As Byte, ByVal index As String)
+    Private Function GetAddr(ByRef b() As Byte, ByVal index As Integer) As String
 
         Return b(index + 5).ToString("X2") & ":" & b(index + 4).ToString("X2") & ":" & _
                 b(index + 3).ToString("X2") & ":" & b(index + 2).ToString("X2") & ":" & _
@@ -102,14 +102,14 @@ Public Class frmPilot
         End If
 
         ' The whole 4096-byte table is written to EEPROM at &HE000.
-        If WriteEepromPilot(b, &HE000, &H1000) = False Then GoTo aaa
+        If WriteEepromPilot(b, &HE000, &H1000) = False Then GoTo write_error
         frmDevice.MyDisconnect()
         ' PilotList is refreshed only after a successful write.
         Array.Copy(b, PilotList, &H1000)
         Me.Cursor = Cursors.Default
         Me.Close()
         Exit Sub
-aaa:
+write_error:
         frmDevice.MyDisconnect()
         Me.Cursor = Cursors.Default
         MsgBox(GetStringMsg("write_error"), MsgBoxStyle.Critical)
